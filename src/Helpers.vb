@@ -1,0 +1,105 @@
+Module Helpers
+
+    Public Const _
+    DefaultLimit As Long = 50
+
+    ''' <summary>
+    ''' Configuration2 is a structure, so assigning Config copies its scalar fields while its arrays
+    ''' remain shared references.
+    ''' </summary>
+    Public Config As Configuration2
+
+    Public _selectedIndex As Integer
+    ''' <summary>
+    ''' The base name must match the embedded resource's manifest name; a mismatch surfaces as
+    ''' MissingManifestResourceException on the first lookup, not here.
+    ''' </summary>
+    Public _resources As New System.Resources.ResourceManager("eRCM_Evaluator.Translate", Reflection.Assembly.GetExecutingAssembly)
+    Public _filePath As String
+    Public _fileName As String
+    Public _versionText As String
+    Public _lastValue As Object
+    Public _startTime As Date
+    Public _endTime As Date
+    Public _isEnabled As Boolean
+    Public _isDirty As Boolean
+    Public _rowCount As Integer
+    Public _columnCount As Integer
+    Public _atmPressure As Single
+
+    Public Structure FloatPair
+        Dim X As Single
+        Dim Y As Single
+
+    End Structure
+    Structure CharBuffer
+        Dim Data() As Char
+    End Structure
+    Structure TextToken
+        Dim Delimiters() As Char
+        Dim Quotes() As Char
+        Dim Value As String
+    End Structure
+
+    Public Structure Configuration2
+        Dim Tokens() As TextToken
+        Dim Origin As FloatPair
+        Dim Offset As FloatPair
+        Dim Separators() As Char
+        Dim Terminators() As Char
+        Dim MinBounds As FloatPair
+        Dim MaxBounds As FloatPair
+        Dim Points As FloatPair()
+        Dim Buffers As CharBuffer()
+        Dim Scale As Single
+        Dim Prefix() As Char
+        Dim Anchor As FloatPair
+        Dim Suffix() As Char
+        Dim Revision As Integer
+        Dim Width As Single
+        Dim Height As Single
+        Dim Depth As Single
+        Dim Label As String
+        Dim Values() As Double
+        Dim Indexes() As Integer
+        Dim Flags() As Boolean
+        Dim Threshold As Single
+        Dim Enabled() As Boolean
+        Dim Counts() As Integer
+        Dim Selected() As Boolean
+        Dim Weights() As Single
+        Dim Codes() As Char
+        Dim IsValid As Boolean
+    End Structure
+
+    ''' <summary>
+    ''' DoubleBuffered is protected on Control, so it is set through reflection with the NonPublic
+    ''' and Instance binding flags.
+    ''' </summary>
+    Public Sub SetDoubleBuffered(ByVal dgv As System.Windows.Forms.DataGridView, ByVal setting As Boolean)
+        Dim dgvType As Type = dgv.[GetType]()
+        Dim pi As Reflection.PropertyInfo = dgvType.GetProperty("DoubleBuffered", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        pi.SetValue(dgv, setting, Nothing)
+    End Sub
+
+    Public Sub ApplyAtmPressure(ByVal parentControl As System.Windows.Forms.Control, ByVal pressure As Single)
+        Dim i As Integer
+        For i = 0 To parentControl.Controls.Count - 1 'Loop through each control
+            ' Exact type match: subclasses of UnitConvert are not updated here but are searched
+            ' for child controls instead.
+            If parentControl.Controls(i).GetType Is GetType(UnitConversion.UnitConvert) Then 'if it is a dunits control
+                With CType(parentControl.Controls(i), UnitConversion.UnitConvert) 'cast as dunits control
+                    ' Only pressure and flow-rate displays take the value; a UnitConvert's own
+                    ' child controls are never searched.
+                    If .DisplayUnitType = UnitConversion.UnitTypeEnum.TypePressure Or .DisplayUnitType = UnitConversion.UnitTypeEnum.TypeFlowRate Then
+                        .AtmPressure = pressure
+                    End If
+                End With
+            ElseIf (parentControl.Controls(i).Controls.Count > 0) Then
+                ' examine the controls inside this control 
+                ApplyAtmPressure(parentControl.Controls(i), pressure)
+            End If
+        Next i
+    End Sub
+
+End Module

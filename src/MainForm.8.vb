@@ -1,0 +1,340 @@
+Option Strict On
+Option Explicit On
+
+Imports UnitConversion
+Imports System.IO
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+    Private Sub LoadFile()
+        Dim i As Integer
+        Dim line As String
+        _isLoading = True
+        Text = "NORLETEC's eRCM Evaluator Software  File: " & ShortenPath(Helpers._filePath, 80)
+        Try
+            Using reader As New StreamReader(Helpers._filePath)
+                With Helpers.Config
+                    For i = 1 To 10
+                        line = reader.ReadLine()
+                        ' Trim turns the Nothing returned at end of file into an empty string, so
+                        ' a short file gives empty titles instead of failing here.
+                        line = Trim(line)
+                        If Not line = "" Then
+                            ' If the stored path does not resolve, it is rebuilt from parts of the
+                            ' setup file's path and of the stored path. Empty lines skip this
+                            ' lookup and stay empty.
+                            If Dir(line) = "" Then
+                                line = GetPathPart(Helpers._filePath, True) & GetPathPart(line, False)
+                            End If
+                        End If
+                        .Tokens(i).Title = line.ToCharArray()
+                        PopulateLoadSteps(i)
+                    Next i
+
+                    mnuEnglishUnits.Checked = True
+
+                    Call SetImperialUnits()
+                    line = reader.ReadLine()
+                    .Origin.English = ParseSingle(line)
+                    ' Formatting and then converting back rounds only the displayed value, e.g.
+                    ' 12.3456 shows as 12.35. The value in Config keeps full precision.
+                    UnitConvert0.DisplayValue = CSng(Format(.Origin.English, "####0.00"))
+                    line = reader.ReadLine()
+                    .Origin.Metric = ParseSingle(line)
+                    UnitConvert1.DisplayValue = CSng(Format(.Origin.Metric, "####0.00"))
+                    line = reader.ReadLine()
+                    .Offset.English = ParseSingle(line)
+                    UnitConvert2.DisplayValue = CSng(Format(.Offset.English, "####0.00"))
+                    line = reader.ReadLine()
+                    .Offset.Metric = ParseSingle(line)
+                    UnitConvert3.DisplayValue = CSng(Format(.Offset.Metric, "####0.00"))
+                    line = reader.ReadLine()
+                    .MinBounds.English = ParseSingle(line)
+                    ' These bounds show as whole numbers, e.g. 1499.6 shows as 1500.
+                    UnitConvert4.DisplayValue = CSng(Format(.MinBounds.English, "###0"))
+                    line = reader.ReadLine()
+                    .MinBounds.Metric = ParseSingle(line)
+                    UnitConvert5.DisplayValue = CSng(Format(.MinBounds.Metric, "###0"))
+                    line = reader.ReadLine()
+                    .MaxBounds.English = ParseSingle(line)
+                    UnitConvert6.DisplayValue = CSng(Format(.MaxBounds.English, "##0.0"))
+                    line = reader.ReadLine()
+                    .MaxBounds.Metric = ParseSingle(line)
+                    UnitConvert7.DisplayValue = CSng(Format(.MaxBounds.Metric, "##0.0"))
+
+                    For i = 1 To 6
+                        Dim uc As UnitConvert
+                        ' For i = 1 to 6 this pairs UnitConvert8/9 up to UnitConvert18/19 inside
+                        ' gbRanges. Even numbers hold English values and odd numbers hold Metric
+                        ' values, the same mapping CopyControlsToState uses.
+                        uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
+                        line = reader.ReadLine()
+                        .Points(i).English = ParseSingle(line)
+                        uc.DisplayValue = CSng(Format(.Points(i).English, "##0.0"))
+                        uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(7 + (2 * i)))), UnitConvert)
+                        line = reader.ReadLine()
+                        .Points(i).Metric = ParseSingle(line)
+                        uc.DisplayValue = CSng(Format(.Points(i).Metric, "##0.0"))
+                    Next i
+                    line = reader.ReadLine()
+                    ' CInt rounds to the nearest integer. The result becomes
+                    ' ComboBox1.SelectedIndex, so a value outside the list throws and the catch
+                    ' block resets the form.
+                    .Revision = CInt(ParseSingle(line))
+                    Call Math.Min(2.0F, Math.Max(0.0F, ParseSingle(line)))
+                    ComboBox1.SelectedIndex = .Revision
+                    ' Each trailing section is optional. A file that ends early stops at the last
+                    ' complete section, and the later sections get defaults. If even the anchor
+                    ' pair is missing, the values below keep whatever they held before.
+                    If reader.Peek() <> -1 Then
+                        line = reader.ReadLine()
+                        .Anchor.English = ParseSingle(line)
+                        UnitConvert20.DisplayValue = CSng(Format(.Anchor.English, "##0.0"))
+                        line = reader.ReadLine()
+                        .Anchor.Metric = ParseSingle(line)
+                        UnitConvert21.DisplayValue = CSng(Format(.Anchor.Metric, "##0.0"))
+                        If reader.Peek() <> -1 Then
+                            For i = 1 To 10
+                                line = reader.ReadLine()
+                                ' CBool accepts "True", "False" or numeric text. Any other text
+                                ' throws and is handled by the reset in the catch block.
+                                .Enabled(i) = CBool(line)
+                                line = reader.ReadLine()
+                                .Counts(i) = CInt(ParseSingle(line))
+                            Next i
+                            If reader.Peek() <> -1 Then
+                                For i = 1 To 10
+                                    line = reader.ReadLine()
+                                    .Selected(i) = CBool(line)
+                                    line = reader.ReadLine()
+                                    .Weights(i) = ParseSingle(line)
+                                Next i
+
+                                If reader.Peek() <> -1 Then
+                                    line = reader.ReadLine()
+                                    .Scale = ParseSingle(line)
+                                    UnitConvert22.DisplayValue = CSng(Format(.Scale, "#########0.0"))
+                                Else
+                                    ' Without a stored scale the default is 99999.
+                                    .Scale = 99999.0F
+                                    UnitConvert22.DisplayValue = CSng(Format(.Scale, "#########0.0"))
+                                End If
+
+                            Else ' Initialize selection to false and weight to zero.
+                                For i = 1 To 10
+                                    .Selected(i) = False
+                                    .Weights(i) = 0.0F 'Initialize to zero
+                                Next i
+                            End If
+
+                        Else ' Initialize as if no file exists
+                            For i = 1 To 10
+                                .Enabled(i) = False
+                                ' A count of -1 marks a row with no count. RefreshGrid2 treats any
+                                ' count of 0 or less the same way.
+                                .Counts(i) = -1
+                            Next i
+                            For i = 1 To 10
+                                .Selected(i) = False
+                                .Weights(i) = 0.0F 'Initialize to zero
+                            Next i
+                        End If
+                    End If
+                    mnuEnglishUnits.Checked = True
+                End With
+            End Using
+        Catch ex As Exception
+            ' Any read or parse failure lands here. The form is reset and both flags are cleared,
+            ' so a failed load never leaves the form marked as loading or changed.
+            MsgBox("An error has occured. Contact NORLETEC for help", MsgBoxStyle.OkOnly, "eRCM Evaluator")
+            Call ResetForm()
+            _dataChanged = False
+            _isLoading = False
+            Exit Sub
+        End Try
+        ' Grid rows 0 to 9 match Config entries 1 to 10, because the Config arrays are indexed
+        ' from 1. This runs only after a load that succeeded.
+        For i = 0 To 9
+            Grid1.Item(7, i).Value = New String(Helpers.Config.Tokens(i + 1).Title)
+        Next i
+        Call RefreshGrid2()
+        _dataChanged = False
+        _isLoading = False
+    End Sub
+
+    Private Sub RefreshGrid2()
+        Dim i As Integer
+        With Helpers.Config
+            For i = 0 To 9
+                ' Disabled rows show a weight of 0 in a grey read-only cell. The stored weight is
+                ' not changed.
+                If .Enabled(i + 1) = True Then
+                    Grid1.Item(1, i).Value = True
+                    Grid1.Item(2, i).Style.BackColor = Color.White
+                    Grid1.Item(2, i).Value = Format(.Weights(i + 1), "###0.0")
+                    Grid1.Item(2, i).ReadOnly = False
+                Else
+                    Grid1.Item(1, i).Value = False
+                    Grid1.Item(2, i).Style.BackColor = Color.LightGray
+                    Grid1.Item(2, i).Value = 0
+                    Grid1.Item(2, i).ReadOnly = True
+                End If
+                If .Selected(i + 1) = True Then
+                    Grid1.Item(3, i).Value = True
+                Else
+                    Grid1.Item(3, i).Value = False
+                End If
+                If .Counts(i + 1) > 0 Then
+                    Grid1.Item(5, i).Style.BackColor = Color.White
+                    ' The count is used directly as an index into the cell's Items, so it has to
+                    ' be less than the number of items the cell holds.
+                    CType(Grid1.Item(5, i), DataGridViewComboBoxCell).Value = CType(Grid1.Item(5, i), DataGridViewComboBoxCell).Items(.Counts(i + 1))
+                    Grid1.Item(5, i).ReadOnly = False
+                    Grid1.Item(4, i).Value = True
+                Else
+                    CType(Grid1.Item(5, i), DataGridViewComboBoxCell).Value = CType(Grid1.Item(5, i), DataGridViewComboBoxCell).Items(0)
+                    Grid1.Item(5, i).Style.BackColor = Color.LightGray
+                    Grid1.Item(5, i).ReadOnly = True
+                    Grid1.Item(4, i).Value = False
+                End If
+            Next i
+            UnitConvert22.DisplayValue = CSng(Format(.Scale, "####0.0"))
+        End With
+
+    End Sub
+
+    Private Sub SaveFile(ByVal stream As IO.Stream)
+        Dim messageBox As NORLETEC_Message_Box.NORLETECMsgBox
+        Dim i As Integer
+        Dim value As String = ""
+
+        messageBox = New NORLETEC_Message_Box.NORLETECMsgBox
+        Text = "NORLETEC's eRCM Evaluator Software  File: " & ShortenPath(Helpers._filePath, 80)
+
+        If Not File.Exists(Helpers._filePath) Then 'ReadOnly
+            If (GetAttr(Helpers._filePath) And FileAttribute.ReadOnly) <> 0 Then
+                messageBox.Display(Helpers._resources.GetString("sSaveError00"), MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"), "", Nothing, Nothing)
+                Exit Sub
+            End If
+        End If
+        ' State is refreshed from the controls first, so the file holds what is on screen rather
+        ' than what was last loaded.
+        Call CopyControlsToState()
+        Try
+            ' Disposing the writer also closes the stream passed in by the caller.
+            Using writer As New BinaryWriter(stream)
+                ' BinaryWriter writes each string with a length prefix. Readers must use the same
+                ' encoding and field order.
+                writer.Write("NORLETEC's eRCM Evaluator")
+                With Helpers.Config
+                    For i = 1 To 50
+                        value = New String(.Tokens(i).Title)
+                        ' An empty title becomes a single space, so every entry is written as a
+                        ' non-empty string.
+                        If value = Nothing Then writer.Write(" ") Else writer.Write(value)
+                    Next i
+                    value = New String(.Separators)
+                    writer.Write(value)
+                    value = New String(.Terminators)
+                    writer.Write(value)
+                    For i = 1 To 6
+                        value = New String(.Buffers(i).Unit)
+                        writer.Write(value)
+                    Next i
+                    value = New String(.Suffix)
+                    writer.Write(value)
+                    value = New String(.Prefix)
+                    writer.Write(value)
+                    value = New String(.Codes)
+                    writer.Write(value)
+
+                    writer.Write(.Origin.English)
+                    writer.Write(.Origin.Metric)
+                    writer.Write(.Offset.English)
+                    writer.Write(.Offset.Metric)
+                    writer.Write(.MinBounds.English)
+                    writer.Write(.MinBounds.Metric)
+                    writer.Write(.MaxBounds.English)
+                    writer.Write(.MaxBounds.Metric)
+
+                    For i = 1 To 6
+                        writer.Write(.Points(i).English)
+                        writer.Write(.Points(i).Metric)
+                    Next i
+                    writer.Write(.Revision)
+                    writer.Write(.Anchor.English)
+                    writer.Write(.Anchor.Metric)
+                    For i = 1 To 50
+                        writer.Write(.Enabled(i))
+                        ' A zero count is written as -1, and the in-memory state is changed as
+                        ' well, so both agree that the row has no count.
+                        If .Counts(i) = 0 Then .Counts(i) = -1
+                        writer.Write(.Counts(i))
+                        writer.Write(.Selected(i))
+                        writer.Write(.Weights(i))
+                    Next i
+                    writer.Write(.Scale)
+                    For i = 0 To 49
+                        ' Convert.ToString gives an empty string for an empty cell. The grid needs
+                        ' at least 50 rows, or the catch block reports an error.
+                        value = Convert.ToString(Grid1.Item(0, i).Value)
+                        writer.Write(value)
+                    Next i
+                    writer.Write(.Width)
+                    writer.Write(.IsValid)
+                    For i = 1 To 50
+                        value = New String(.Tokens(i).gsExcDesc)
+                        If value = Nothing Then writer.Write(" ") Else writer.Write(value)
+                    Next i
+                End With
+            End Using
+        Catch ex As Exception
+            MsgBox("An error has occured. Contact NORLETEC for help", MsgBoxStyle.OkOnly, "eRCM Evaluator")
+        End Try
+
+        _dataChanged = False
+    End Sub
+
+    Private Sub CopyControlsToState()
+        Dim i As Integer
+        Dim uc As UnitConvert
+        Dim unit As String
+
+        With Helpers.Config
+
+            .Origin.English = UnitConvert0.ReturnValue
+            .Origin.Metric = UnitConvert1.ReturnValue
+            .Offset.English = UnitConvert2.ReturnValue
+            .Offset.Metric = UnitConvert3.ReturnValue
+            .MinBounds.English = UnitConvert4.ReturnValue
+            .MinBounds.Metric = UnitConvert5.ReturnValue
+            .MaxBounds.English = UnitConvert6.ReturnValue
+            .MaxBounds.Metric = UnitConvert7.ReturnValue
+            For i = 1 To 6
+                uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
+                .Points(i).English = uc.ReturnValue
+                uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(7 + (2 * i)))), UnitConvert)
+                .Points(i).Metric = uc.ReturnValue
+            Next i
+            .Revision = ComboBox1.SelectedIndex
+            .Anchor.English = UnitConvert20.ReturnValue
+            .Anchor.Metric = UnitConvert21.ReturnValue
+            .Scale = UnitConvert22.ReturnValue
+            ' The unit text currently chosen on these controls is saved in these fields so that
+            ' the unit selections are kept.
+            .Separators = UnitConvert1.DisplayUnit.ToCharArray()
+            .Terminators = UnitConvert3.DisplayUnit.ToCharArray()
+            For i = 1 To 6
+                ' Only the units of the English-side point controls (UnitConvert8, 10 through 18)
+                ' are stored.
+                uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
+                unit = uc.DisplayUnit
+                .Buffers(i).Unit = unit.ToCharArray()
+            Next i
+            .Suffix = UnitConvert21.DisplayUnit.ToCharArray()
+            .Prefix = UnitConvert22.DisplayUnit.ToCharArray()
+            .Codes = UnitConvert23.DisplayUnit.ToCharArray()
+        End With
+    End Sub
+
+End Class
