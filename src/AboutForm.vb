@@ -17,8 +17,8 @@ Partial Public Class AboutForm
         lblVersion.Text = "Version: " & My.Application.Info.Version.ToString
         lblPublishDate.Text = "Publish Date: " & publishDate
         lblCopyright.Text = My.Application.Info.Copyright
-        ' Reads the version through My.Forms.MainForm, so that form's Kernel must be usable.
-        lblKernelVers.Text = "Kernel Version: " & CStr(My.Forms.MainForm.Kernel.KernelVersion())
+        ' Reads the version through My.Forms.MainForm, so that form's FirstKernel must be usable.
+        lblKernelVers.Text = "Kernel Version: " & CStr(My.Forms.MainForm.FirstKernel.KernelVersion())
 
     End Sub
 

@@ -48,7 +48,7 @@ Public Class DefineModelsForm
             UnitConvertBasePress.DisplayUnit = .Label
             UnitConvertBasePress.ReturnValue = .Height
             'Temperatures
-            UnitConvertBaseTemp.DisplayUnit = .Buffers(1).TempUnit.ToString
+            UnitConvertBaseTemp.DisplayUnit = New String(.Buffers(1).Data)
             UnitConvertBaseTemp.ReturnValue = .Depth
         End With
     End Sub

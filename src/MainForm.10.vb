@@ -1,5 +1,5 @@
 Imports eRCM_Kernel
-Imports ACI_Message_Box
+Imports NORLETEC_Message_Box
 
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
@@ -24,10 +24,10 @@ Partial Public Class MainForm
     ''' Returns True only when SecondKernel reports a successful load.
     ''' </summary>
     Private Function LoadSecondaryViewerFile(ByVal unitIndex As Integer, ByVal checkBaseConditions As Boolean) As Boolean
-        Dim aciMsgBox As New ACIMsgBox
+        Dim aciMsgBox As New NORLETECMsgBox
         Dim fileName As String
         Dim fileLoaded As Boolean = False
-        fileName = New String(CType(Trim(Helpers.Config.Units(unitIndex).SecondaryViewerFile), Char())) ' file to load
+        fileName = New String(CType(Trim(Helpers.Config.Tokens(unitIndex).Quotes), Char())) ' file to load
         Dim index As Integer
         Dim coUnitConvert As UnitConversion.UnitConvert
         Dim baseWarning As String = ""
@@ -41,7 +41,7 @@ Partial Public Class MainForm
                 SecondKernel.ACI_LoadData(fileName)
                 If Not SecondKernel.IsFileValid Then
                     LoadSecondaryViewerFile = False
-                    fileName = Helpers.Localization.GetString("sInvalidViewerFile")
+                    fileName = Helpers._resources.GetString("sInvalidViewerFile")
 
                     If fileName <> "" Then
                         ' error loading viewer file, log no rateable message
@@ -80,18 +80,18 @@ Partial Public Class MainForm
                 If checkBaseConditions Then
 
                     ' Same 0.25 psia tolerance as the primary load.
-                    If Math.Abs(Helpers.Config.BasePressure - SecondKernel.ACI_FrameBasePressAbsForFlow) > 0.25 Then
-                        fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.ACI_FrameBasePressAbsForFlow), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.BasePressure), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
+                    If Math.Abs(Helpers.Config.Height - SecondKernel.ACI_FrameBasePressAbsForFlow) > 0.25 Then
+                        fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.ACI_FrameBasePressAbsForFlow), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Height), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
                         baseWarning &= "WARNING: Viewer file Pressure base condition does NOT match the Pressure base condition set in this program. "
                         baseWarning &= "This program uses the Common base conditions in the 'Define Models' window for all models. "
-                        baseWarning &= "Viewer file Base Pressure: " & Format(fileValue, "#####0.00") & " " & Helpers.Config.PressureUnit & ", Common Base Pressure: " & Format(commonValue, "#####0.00") & " " & Helpers.Config.PressureUnit & vbNewLine
+                        baseWarning &= "Viewer file Base Pressure: " & Format(fileValue, "#####0.00") & " " & Helpers.Config.Label & ", Common Base Pressure: " & Format(commonValue, "#####0.00") & " " & Helpers.Config.Label & vbNewLine
                         baseWarning &= "File:" & vbNewLine & SecondKernel.eRCMViewerFilename & vbNewLine & vbNewLine
                     End If
 
-                    If Math.Abs(Helpers.Config.BaseTemperature - (SecondKernel.ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
+                    If Math.Abs(Helpers.Config.Depth - (SecondKernel.ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
                         fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.ACI_FrameBaseTempRForFlow - 459.67), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.BaseTemperature), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Depth), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
                         baseWarning &= "WARNING: Viewer file Temperature base condition does NOT match the Temperature base condition set in this program. "
                         baseWarning &= "This program uses the Common base conditions in the 'Define Models' window for all models. "
                         baseWarning &= "Viewer file Base Temperature: " & Format(fileValue, "####0.00") & " " & UnitConvert9.DisplayUnit & ", Common Base Temperature: " & Format(commonValue, "####0.00") & " " & UnitConvert9.DisplayUnit & vbNewLine
@@ -102,40 +102,40 @@ Partial Public Class MainForm
 
                         _accumulatedWarnings &= baseWarning
 
-                        Dim baseMsgBox As New ACI_Message_Box.ACIMsgBox
-                        baseMsgBox.Display(baseWarning, MsgBoxStyle.OkOnly, "eRCM Unit Staging", "", Helpers.Localization.GetString("sOk"), "", Nothing, Nothing)
+                        Dim baseMsgBox As New NORLETEC_Message_Box.NORLETECMsgBox
+                        baseMsgBox.Display(baseWarning, MsgBoxStyle.OkOnly, "eRCM Unit Staging", "", Helpers._resources.GetString("sOk"), "", Nothing, Nothing)
                         lblBaseConditions.Visible = True
                     End If
-                    If Math.Abs(Helpers.Config.AtmosphericPressure - SecondKernel.AtmPress) > 0.25 Then
-                        fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.AtmPress), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.AtmosphericPressure), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
+                    If Math.Abs(Helpers.Config.Width - SecondKernel.AtmPress) > 0.25 Then
+                        fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.AtmPress), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Width), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
                         atmWarning &= "WARNING: Viewer file Atmospheric Pressure does NOT match the Atmospheric Pressure set in this program. "
                         atmWarning &= "Although not required, it is recommended that all units use the same Atmospheric Pressure. "
-                        atmWarning &= "Viewer file Atmospheric Pressure: " & Format(fileValue, "####0.00") & " " & Helpers.Config.PressureUnit & ", Common Atmospheric Pressure: " & Format(commonValue, "####0.00") & " " & Helpers.Config.PressureUnit & vbNewLine
+                        atmWarning &= "Viewer file Atmospheric Pressure: " & Format(fileValue, "####0.00") & " " & Helpers.Config.Label & ", Common Atmospheric Pressure: " & Format(commonValue, "####0.00") & " " & Helpers.Config.Label & vbNewLine
                         atmWarning &= "File:" & vbNewLine & SecondKernel.eRCMViewerFilename & vbNewLine & vbNewLine
                         atmWarning &= "Would you like to use the Common Atmospheric Pressure (Yes) for this model?"
-                        Dim atmMsgBox As New ACIMsgBox
+                        Dim atmMsgBox As New NORLETECMsgBox
                         If atmMsgBox.Display(atmWarning, MsgBoxStyle.YesNo, "eRCM Unit Staging", "Yes", "No", "", Nothing, Nothing) = MsgBoxResult.Yes Then
-                            SecondKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.AtmosphericPressure))
+                            SecondKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.Width))
                         End If
                     End If
                 End If
                 ' As in the primary load, the common base conditions are applied regardless of the
                 ' warning.
-                SecondKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.BasePressure), CDbl(Helpers.Config.BaseTemperature))
+                SecondKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.Height), CDbl(Helpers.Config.Depth))
                 ' change ambient temperature to 60 degF
                 SecondKernel.ACI_ChangeAmbientTempF(60)
                 SecondKernel.ACI_ChangeSpeed(SecondKernel.RangeInfo(1, 6))
                 SecondKernel.ACI_ChangeOperatingConditionsTs1Ps1PdN(SecondKernel.RangeInfo(1, 11), SecondKernel.RangeInfo(1, 1), SecondKernel.RangeInfo(1, 3))
                 SecondKernel.ACI_CalcSinglePoint(1, False, False)
                 ' validate range(1) for this file
-                FirstKernel.ChangeOpCondition(FirstKernel.RangeInfo(1, 1), FirstKernel.RangeInfo(1, 3), FirstKernel.RangeInfo(1, 6), 80.0#, 120, 120, 120, 120, 120)
+                SecondKernel.ChangeOpCondition(SecondKernel.RangeInfo(1, 1), SecondKernel.RangeInfo(1, 3), SecondKernel.RangeInfo(1, 6), 80.0#, 120, 120, 120, 120, 120)
                 ' As in the primary load, both statements after Else belong to the Else branch, so
                 ' fileLoaded is True only when SecondKernel reports a successful load.
-                If Not SecondKernel.SuccessfulFileLoad Then fileName = Helpers.Localization.GetString("sInvalidViewerFile") Else fileName = "" : fileLoaded = True
+                If Not SecondKernel.SuccessfulFileLoad Then fileName = Helpers._resources.GetString("sInvalidViewerFile") Else fileName = "" : fileLoaded = True
 
             Else
-                fileName = Helpers.Localization.GetString("sFileFindError")
+                fileName = Helpers._resources.GetString("sFileFindError")
             End If
 
             If fileName <> "" Then
@@ -152,10 +152,10 @@ Partial Public Class MainForm
     ''' primary file loaded successfully, and problems are written to txtReport.
     ''' </summary>
     Private Function LoadPrimaryViewerFile(ByVal unitIndex As Integer, ByVal checkBaseConditions As Boolean) As Boolean
-        Dim aciMsgBox As New ACIMsgBox
+        Dim aciMsgBox As New NORLETECMsgBox
         Dim fileName As String
         Dim fileLoaded As Boolean = False
-        fileName = New String(CType(Trim(Helpers.Config.Units(unitIndex).PrimaryViewerFile), Char())) ' file to load
+        fileName = New String(CType(Trim(Helpers.Config.Tokens(unitIndex).Delimiters), Char())) ' file to load
         Dim index As Integer
         Dim coUnitConvert As UnitConversion.UnitConvert
         Dim baseWarning As String = ""
@@ -172,7 +172,7 @@ Partial Public Class MainForm
                 ' setup and the secondary file. If the localized text is empty, nothing is logged.
                 If Not FirstKernel.IsFileValid Then
                     LoadPrimaryViewerFile = False
-                    fileName = Helpers.Localization.GetString("sInvalidViewerFile")
+                    fileName = Helpers._resources.GetString("sInvalidViewerFile")
 
                     If fileName <> "" Then
                         ' error loading viewer file, log no rateable message
@@ -221,21 +221,21 @@ Partial Public Class MainForm
 
                     ' Both values are in psia and a gap over 0.25 psia warns. For example, 14.73
                     ' against 14.696 (0.034) passes, but 14.73 against 15.025 (0.295) does not.
-                    If Math.Abs(Helpers.Config.BasePressure - FirstKernel.ACI_FrameBasePressAbsForFlow) > 0.25 Then
-                        fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.ACI_FrameBasePressAbsForFlow), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.BasePressure), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
+                    If Math.Abs(Helpers.Config.Height - FirstKernel.ACI_FrameBasePressAbsForFlow) > 0.25 Then
+                        fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.ACI_FrameBasePressAbsForFlow), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Height), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
                         baseWarning &= "WARNING: Viewer file Pressure base condition does NOT match the Pressure base condition set in this program. "
                         baseWarning &= "This program uses the Common base conditions in the 'Define Models' window for all models. "
-                        baseWarning &= "Viewer file Base Pressure: " & Format(fileValue, "#####0.00") & " " & Helpers.Config.PressureUnit & ", Common Base Pressure: " & Format(commonValue, "#####0.00") & " " & Helpers.Config.PressureUnit & vbNewLine
+                        baseWarning &= "Viewer file Base Pressure: " & Format(fileValue, "#####0.00") & " " & Helpers.Config.Label & ", Common Base Pressure: " & Format(commonValue, "#####0.00") & " " & Helpers.Config.Label & vbNewLine
                         baseWarning &= "File:" & vbNewLine & FirstKernel.eRCMViewerFilename & vbNewLine & vbNewLine
                     End If
 
                     ' The file's base temperature is in degrees Rankine and the common one in deg
                     ' F, so 459.67 is subtracted first: 519.67 R becomes 60 deg F. Differences up
                     ' to 0.25 deg F pass.
-                    If Math.Abs(Helpers.Config.BaseTemperature - (FirstKernel.ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
+                    If Math.Abs(Helpers.Config.Depth - (FirstKernel.ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
                         fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.ACI_FrameBaseTempRForFlow - 459.67), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.BaseTemperature), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Depth), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
                         baseWarning &= "WARNING: Viewer file Temperature base condition does NOT match the Temperature base condition set in this program. "
                         baseWarning &= "This program uses the Common base conditions in the 'Define Models' window for all models. "
                         baseWarning &= "Viewer file Base Temperature: " & Format(fileValue, "####0.00") & " " & UnitConvert9.DisplayUnit & ", Common Base Temperature: " & Format(commonValue, "####0.00") & " " & UnitConvert9.DisplayUnit & vbNewLine
@@ -249,31 +249,31 @@ Partial Public Class MainForm
 
                         _accumulatedWarnings &= baseWarning
 
-                        Dim baseMsgBox As New ACI_Message_Box.ACIMsgBox
-                        baseMsgBox.Display(baseWarning, MsgBoxStyle.OkOnly, "eRCM Unit Staging", "", Helpers.Localization.GetString("sOk"), "", Nothing, Nothing)
+                        Dim baseMsgBox As New NORLETEC_Message_Box.NORLETECMsgBox
+                        baseMsgBox.Display(baseWarning, MsgBoxStyle.OkOnly, "eRCM Unit Staging", "", Helpers._resources.GetString("sOk"), "", Nothing, Nothing)
                         lblBaseConditions.Visible = True
                     End If
                     ' Checked on its own, even when the base conditions match, and never added to
                     ' _accumulatedWarnings. Answering No leaves the file's own atmospheric
                     ' pressure in the kernel.
-                    If Math.Abs(Helpers.Config.AtmosphericPressure - FirstKernel.AtmPress) > 0.25 Then
-                        fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.AtmPress), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.AtmosphericPressure), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
+                    If Math.Abs(Helpers.Config.Width - FirstKernel.AtmPress) > 0.25 Then
+                        fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.AtmPress), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Width), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
                         atmWarning &= "WARNING: Viewer file Atmospheric Pressure does NOT match the Atmospheric Pressure set in this program. "
                         atmWarning &= "Although not required, it is recommended that all units use the same Atmospheric Pressure. "
-                        atmWarning &= "Viewer file Atmospheric Pressure: " & Format(fileValue, "####0.00") & " " & Helpers.Config.PressureUnit & ", Common Atmospheric Pressure: " & Format(commonValue, "####0.00") & " " & Helpers.Config.PressureUnit & vbNewLine
+                        atmWarning &= "Viewer file Atmospheric Pressure: " & Format(fileValue, "####0.00") & " " & Helpers.Config.Label & ", Common Atmospheric Pressure: " & Format(commonValue, "####0.00") & " " & Helpers.Config.Label & vbNewLine
                         atmWarning &= "File:" & vbNewLine & FirstKernel.eRCMViewerFilename & vbNewLine & vbNewLine
                         atmWarning &= "Would you like to use the Common Atmospheric Pressure (Yes) for this model?"
-                        Dim atmMsgBox As New ACIMsgBox
+                        Dim atmMsgBox As New NORLETECMsgBox
                         If atmMsgBox.Display(atmWarning, MsgBoxStyle.YesNo, "eRCM Unit Staging", "Yes", "No", "", Nothing, Nothing) = MsgBoxResult.Yes Then
-                            FirstKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.AtmosphericPressure))
+                            FirstKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.Width))
                         End If
                     End If
                 End If
                 ' The common base conditions are applied whether or not a mismatch was checked or
                 ' found. The base warning only informs; atmospheric pressure is the one value the
                 ' user may choose to replace.
-                FirstKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.BasePressure), CDbl(Helpers.Config.BaseTemperature))
+                FirstKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.Height), CDbl(Helpers.Config.Depth))
                 ' change ambient temperature to 60 degF
                 FirstKernel.ACI_ChangeAmbientTempF(60)
                 ' Speed, operating conditions and the single-point calculation follow the base and
@@ -286,10 +286,10 @@ Partial Public Class MainForm
                 ' In this single-line If, both statements after Else belong to the Else branch.
                 ' fileLoaded becomes True only when SuccessfulFileLoad is set, and the empty
                 ' fileName suppresses the report line below.
-                If Not FirstKernel.SuccessfulFileLoad Then fileName = Helpers.Localization.GetString("sInvalidViewerFile") Else fileName = "" : fileLoaded = True
+                If Not FirstKernel.SuccessfulFileLoad Then fileName = Helpers._resources.GetString("sInvalidViewerFile") Else fileName = "" : fileLoaded = True
 
             Else
-                fileName = Helpers.Localization.GetString("sFileFindError")
+                fileName = Helpers._resources.GetString("sFileFindError")
             End If
 
             If fileName <> "" Then
@@ -297,7 +297,7 @@ Partial Public Class MainForm
             End If
         End If
         If fileLoaded Then
-            fileName = New String(CType(Trim(Helpers.Config.Units(unitIndex).SecondaryViewerFile), Char()))
+            fileName = New String(CType(Trim(Helpers.Config.Tokens(unitIndex).Quotes), Char()))
             If fileName <> "" Then
                 ' Runs only when the primary file loaded and a secondary path is set. VB's And
                 ' does not short-circuit, so LoadSecondaryViewerFile is always called on this

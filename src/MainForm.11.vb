@@ -81,7 +81,7 @@ Partial Public Class MainForm
         Dim Count As Integer = 0
 
         For I = 1 To 50
-            If Config.ModelEvaluated(I) Then
+            If Config.Flags(I) Then
                 Count += 1
             End If
         Next I
@@ -92,8 +92,8 @@ Partial Public Class MainForm
             Report = Report & "Date: " & FormatDateTime(Now, DateFormat.LongDate) & vbCrLf & vbCrLf
             Report = Report & _resources.GetString("sReport01") & vbCrLf
             For I = 1 To 50
-                If Config.ModelEvaluated(I) Then
-                    TempStr = New String(Config.Model(I).LoadFile)
+                If Config.Flags(I) Then
+                    TempStr = New String(Config.Tokens(I).Delimiters)
                     Report = Report & "Model-" & Convert.ToString(Grid1.Item(0, I - 1).Value) & ": " & TempStr & vbCrLf
                 End If
             Next I
@@ -162,7 +162,7 @@ Partial Public Class MainForm
         BuildReport()
         ' The report is only copied when it has text.
         If _currentFilePath.Length > 1 Then
-            Clipboard.SetText(_currentFilePath)
+            System.Windows.Forms.Clipboard.SetText(_currentFilePath)
             NORLETECMsgBox1.Display(_resources.GetString("sReportCopied"), MsgBoxStyle.OkOnly, _resources.GetString("sMsgBoxTitle"), "", _resources.GetString("sOk"), "", Nothing, Nothing)
         End If
     End Sub
@@ -172,21 +172,21 @@ Partial Public Class MainForm
 
         Grid1.Item(0, _rowCount).Value = "Model " & _rowCount + 1
         Grid1.Item(1, _rowCount).Value = False
-        Config.UseModel(_rowCount + 1) = False
+        Config.Enabled(_rowCount + 1) = False
         Grid1.Item(2, _rowCount).Value = ""
         Grid1.Item(2, _rowCount).Style.BackColor = Color.LightGray
-        Config.ratio(_rowCount + 1) = 0
+        Config.Weights(_rowCount + 1) = 0
         Grid1.Item(3, _rowCount).Value = False
-        Config.UseSuction(_rowCount + 1) = False
+        Config.Selected(_rowCount + 1) = False
         Grid1.Item(4, _rowCount).Value = False
         Dim Combo2 As DataGridViewComboBoxCell = Grid1.Item(5, _rowCount)
         Combo2.Value = Combo2.Items.Item(0)
         Grid1.Item(5, _rowCount).Style.BackColor = Color.LightGray
 
         ' -1 means no combo selection is stored for this model.
-        Config.ComboIndex(_rowCount + 1) = -1
+        Config.Counts(_rowCount + 1) = -1
         Grid1.Item(6, _rowCount).Value = ""
-        Config.Model(_rowCount + 1).LoadFile = ""
+        Config.Tokens(_rowCount + 1).Delimiters = ""
     End Sub
 
     Private Sub CollapseGridFromMenu(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCollapseGrid.Click
@@ -199,10 +199,10 @@ Partial Public Class MainForm
 
 
     Private Sub ShowAcceptDialog(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuLicense.Click
-        frmNORLETECLicense.cmdReject.Visible = False
-        frmNORLETECLicense.TextBox2.Visible = False
-        frmNORLETECLicense.cmdAccept.Text = _resources.GetString("sOk")
-        frmNORLETECLicense.ShowDialog(Me)
+        LicenseForm.cmdReject.Visible = False
+        LicenseForm.TextBox2.Visible = False
+        LicenseForm.cmdAccept.Text = _resources.GetString("sOk")
+        LicenseForm.ShowDialog(Me)
     End Sub
 
     Private Sub SelectRow(sender As Object, e As DataGridViewCellMouseEventArgs) Handles Grid1.CellMouseDown
@@ -311,16 +311,16 @@ Partial Public Class MainForm
         ' starts from what is on screen. They are read back afterwards because the dialog may
         ' change them.
         For I = 0 To Grid1.RowCount - 1
-            Config.Model(I + 1).LoadFile = Grid1.Item(6, I).Value
-            Config.Model(I + 1).ModelName = Grid1.Item(0, I).Value
+            Config.Tokens(I + 1).Delimiters = Grid1.Item(6, I).Value
+            Config.Tokens(I + 1).Value = Grid1.Item(0, I).Value
         Next I
         frmDefineUnits.ShowDialog(Me)
-        ApplyAtmPressure(Me, Config.AtmPressure)
+        ApplyAtmPressure(Me, Config.Width)
         lblBaseConditions.Visible = False
 
         For I = 0 To Grid1.RowCount - 1
-            Grid1.Item(6, I).Value = New String(Config.Model(I + 1).LoadFile)
-            Grid1.Item(0, I).Value = Config.Model(I + 1).ModelName
+            Grid1.Item(6, I).Value = New String(Config.Tokens(I + 1).Delimiters)
+            Grid1.Item(0, I).Value = Config.Tokens(I + 1).Value
             PopulateLoadSteps(I + 1)
         Next I
         _dataChanged = True

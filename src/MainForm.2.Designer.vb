@@ -1,49 +1,49 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents MainMenu As System.Windows.Forms.MenuStrip
-    Friend WithEvents FileMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OptionsMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpMenu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnu As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RangeGrid As System.Windows.Forms.DataGridView
-    Friend WithEvents LogoBox As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents RangesGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents InstructionsGroup As System.Windows.Forms.GroupBox
-    Friend WithEvents InstructionsBox As System.Windows.Forms.TextBox
-    Friend WithEvents InfoLabel99 As System.Windows.Forms.Label
+    Friend WithEvents gbInstructions As System.Windows.Forms.GroupBox
+    Friend WithEvents txtInstructions As System.Windows.Forms.TextBox
+    Friend WithEvents Label99 As System.Windows.Forms.Label
     Friend WithEvents UnitSelector As System.Windows.Forms.ComboBox
     Friend WithEvents EvaluateButton As System.Windows.Forms.Button
-    Friend WithEvents NewFileMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Separator1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents OpenFileMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Separator2 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SaveFileMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNewFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuOpenFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSaveFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SaveFileAsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Separator3 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents PrintMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Separator4 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ExitMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ViewCurrentFileMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Separator5 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents SetRangesMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Separator6 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ContentsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Separator7 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents UpdatesMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Separator8 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents AboutMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents InfoLabel4 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel3 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel2 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel1 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel0 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel10 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel9 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel8 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel7 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel6 As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel5 As System.Windows.Forms.Label
-    Friend WithEvents OpenLegacyMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuViewCurrenteRCMFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSetRanges As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuContents As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuUpdates As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label0 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents mnuOpenLegacy As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CalculationProgress As System.Windows.Forms.ProgressBar
     Friend WithEvents InfoLabel14 As System.Windows.Forms.Label
 End Class

@@ -63,7 +63,7 @@ Partial Public Class MainForm
 		LoadRecentFiles()
 		LoadRecentPlaces()
 		ResetForm()
-		Helpers.ApplyAtmPressure(Me, Helpers.Config.AtmPressure)
+		Helpers.ApplyAtmPressure(Me, Helpers.Config.Width)
 		_isLoading = False
 		OpenCommandLineFile(".eef2", "eRCM Evaluator")
 		AutomaticUpdater1.UpdateType = wyDay.Controls.UpdateType.Automatic
@@ -300,19 +300,19 @@ Partial Public Class MainForm
 		For j = 0 To 6
 			Helpers.Config.Buffers(j).Data = New Char(512) {}
 		Next
-		Helpers.Config.Pairs = New Helpers.FloatPair(6) {}
-		Helpers.Config.ModelResults = New Double(50) {}
-		Helpers.Config.ModelIndexes = New Integer(50) {}
-		Helpers.Config.ModelEnabled = New Boolean(50) {}
-		Helpers.Config.ModelSelected = New Boolean(50) {}
-		Helpers.Config.LoadSteps = New Integer(50) {}
-		Helpers.Config.ModelFixed = New Boolean(50) {}
-		Helpers.Config.ModelSpeeds = New Single(50) {}
-		Helpers.Config.UnitCode1 = New Char(10) {}
-		Helpers.Config.UnitCode2 = New Char(10) {}
-		Helpers.Config.UnitCode3 = New Char(10) {}
-		Helpers.Config.UnitCode4 = New Char(10) {}
-		Helpers.Config.UnitCode5 = New Char(10) {}
+		Helpers.Config.Points = New Helpers.FloatPair(6) {}
+		Helpers.Config.Values = New Double(50) {}
+		Helpers.Config.Indexes = New Integer(50) {}
+		Helpers.Config.Enabled = New Boolean(50) {}
+		Helpers.Config.Selected = New Boolean(50) {}
+		Helpers.Config.Counts = New Integer(50) {}
+		Helpers.Config.Flags = New Boolean(50) {}
+		Helpers.Config.Weights = New Single(50) {}
+		Helpers.Config.Separators = New Char(10) {}
+		Helpers.Config.Terminators = New Char(10) {}
+		Helpers.Config.Suffix = New Char(10) {}
+		Helpers.Config.Prefix = New Char(10) {}
+		Helpers.Config.Codes = New Char(10) {}
 	End Sub
 
 	Private Sub OpenWebsite(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
@@ -378,11 +378,11 @@ Partial Public Class MainForm
 	Private Function IsLoadStepValid(ByVal m As Integer) As Boolean
 		Dim c As New NORLETEC_Message_Box.NORLETECMsgBox
 
-		If Helpers.Config.GCTypeWarning = True Then
+		If Helpers.Config.IsValid = True Then
 			IsLoadStepValid = True
-		ElseIf Helpers.Config.LoadSteps(m) = -1 Then
+		ElseIf Helpers.Config.Counts(m) = -1 Then
 			IsLoadStepValid = True
-		ElseIf Helpers.Config.LoadSteps(m) > FirstKernel.NumberOfLoadSteps Then
+		ElseIf Helpers.Config.Counts(m) > FirstKernel.NumberOfLoadSteps Then
 			c.Display(Helpers._resources.GetString("sBadFixedLS") & vbCrLf & vbCrLf & Grid1(6, m - 1).Value, MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"), "", Nothing, Nothing)
 			IsLoadStepValid = False
 		Else

@@ -43,7 +43,7 @@ Partial Public Class MainForm
         Dim totalRuns As Single
         Dim runCounter As Single
         Dim failureLog As String
-        Dim dialogBox As New ACI_Message_Box.ACIMsgBox
+        Dim dialogBox As New NORLETEC_Message_Box.NORLETECMsgBox
 
         Dim suctionPoints As New List(Of Single)
         Dim dischargePoints As New List(Of Single)
@@ -64,7 +64,7 @@ Partial Public Class MainForm
         If Not ComputeRanges() Then Exit Sub
 
         'Check to see if load steps exist for all models
-        For index = 0 To Grid1.ColumnCount - 1
+        For index = 0 To Grid1.RowCount - 1
             ' A model flagged in column 4 must have a fixed step picked in column 5. The entry
             ' "Load Steps" means none was picked, so the whole run stops before anything is
             ' computed.
@@ -129,10 +129,10 @@ Partial Public Class MainForm
                             lineText = sr.ReadLine
                             fields = lineText.Split(vbTab)
                             'Only include if Ps/Pd within possible range
-                            If ParseSingle(fields(0)) >= .Origin.Minimum And
-                                ParseSingle(fields(0)) <= .Origin.Maximum AndAlso
-                                (ParseSingle(fields(1)) >= .Offset.Minimum And
-                                ParseSingle(fields(1)) <= .Offset.Maximum) Then
+                            If ParseSingle(fields(0)) >= .Origin.X And
+                                ParseSingle(fields(0)) <= .Origin.Y AndAlso
+                                (ParseSingle(fields(1)) >= .Offset.X And
+                                ParseSingle(fields(1)) <= .Offset.Y) Then
 
                                 ' The difference test is strict, so a pair whose difference equals
                                 ' .Scale exactly is dropped.
@@ -219,11 +219,11 @@ Partial Public Class MainForm
 
                 If .Weights(modelIndex) > 0 Then
                     ' Floor for the Ps step-down. A positive per-model weight can lower it below
-                    ' Origin.Minimum, but never below _scaleFactor. For example, weight 40,
-                    ' Origin.Minimum 50 and _scaleFactor 30 give Max(Min(40, 50), 30) = 40.
-                    minSuction = Max(Min(.Weights(modelIndex), .Origin.Minimum), _scaleFactor)
+                    ' Origin.X, but never below _scaleFactor. For example, weight 40,
+                    ' Origin.X 50 and _scaleFactor 30 give Max(Min(40, 50), 30) = 40.
+                    minSuction = Max(Min(.Weights(modelIndex), .Origin.X), _scaleFactor)
                 Else 'Use either user input (in _scaleFactor...)
-                    minSuction = Max(.Origin.Minimum, _scaleFactor)
+                    minSuction = Max(.Origin.X, _scaleFactor)
                 End If
 
                 Me.Cursor = Cursors.WaitCursor
@@ -259,7 +259,7 @@ Partial Public Class MainForm
                         End If
 
                         '1-2 Set RPM
-                        speed = Int(RandomBetween(.MinBounds.Minimum, .MinBounds.Maximum) + 0.5)
+                        speed = Int(RandomBetween(.MinBounds.X, .MinBounds.Y) + 0.5)
                         ' The drawn speed was rounded half up to a whole RPM, so 1199.5 becomes
                         ' 1200.
                         FirstKernel.ACI_ChangeSpeed(speed)
@@ -267,17 +267,17 @@ Partial Public Class MainForm
                             SecondKernel.ACI_ChangeSpeed(speed)
                         End If
                         '1-3 Set Ambient Temperature
-                        FirstKernel.ACI_ChangeAmbientTempF(RandomBetween(.Anchor.Minimum, .Anchor.Maximum))
+                        FirstKernel.ACI_ChangeAmbientTempF(RandomBetween(.Anchor.X, .Anchor.Y))
                         If useSecondKernel Then
                             ' The second kernel gets its own draw, so its ambient temperature can
                             ' differ from the first kernel's. Each point also uses one more random
                             ' value when the second kernel is active.
-                            SecondKernel.ACI_ChangeAmbientTempF(RandomBetween(.Anchor.Minimum, .Anchor.Maximum))
+                            SecondKernel.ACI_ChangeAmbientTempF(RandomBetween(.Anchor.X, .Anchor.Y))
                         End If
 
                         '1-b Set Engine Frame Torque
                         '    Frame Torque in kNm * (Km/Nm) = kNm / 100  (this gets BHP in HP)
-                        frameTorque = RandomBetween(.MaxBounds.Minimum, .MaxBounds.Maximum)
+                        frameTorque = RandomBetween(.MaxBounds.X, .MaxBounds.Y)
                         FirstKernel.ACI_SetFrameRatedTorque(frameTorque * 0.01)
                         If useSecondKernel Then
                             SecondKernel.ACI_SetFrameRatedTorque(frameTorque * 0.01)
@@ -298,7 +298,7 @@ Partial Public Class MainForm
                         End If
 
                         '2. Set stage 1 suction temp Ts1
-                        baseTs = RandomBetween(.Points(1).Minimum, .Points(1).Maximum)
+                        baseTs = RandomBetween(.Points(1).X, .Points(1).Y)
                         ' The same Ts1 is passed again on every operating-condition change in the
                         ' step-down loop below.
                         FirstKernel.ACI_SetStageDataBaseTs(1, baseTs)
@@ -306,15 +306,15 @@ Partial Public Class MainForm
                             SecondKernel.ACI_SetStageDataBaseTs(1, baseTs)
                         End If
                         '3. Set suction pressure
-                        suctionPressure = RandomBetween(.Origin.Minimum, .Origin.Maximum)
+                        suctionPressure = RandomBetween(.Origin.X, .Origin.Y)
                         If Not chkUseMaxPressDiff.Checked Then
-                            dischargePressure = RandomBetween(Max(suctionPressure, .Offset.Minimum), .Offset.Maximum)     'Highest of Ps and lowest Pd (user-defined)
+                            dischargePressure = RandomBetween(Max(suctionPressure, .Offset.X), .Offset.Y)     'Highest of Ps and lowest Pd (user-defined)
                         Else
-                            ' Pd is drawn between Max(Ps, Offset.Minimum) and Ps + Scale. With Ps
-                            ' 100, Offset.Minimum 150 and Scale 200, the range is 150 to 300. If
+                            ' Pd is drawn between Max(Ps, Offset.X) and Ps + Scale. With Ps
+                            ' 100, Offset.X 150 and Scale 200, the range is 150 to 300. If
                             ' Ps + Scale falls below the lower bound, the range collapses to that
-                            ' bound: Ps 100, Offset.Minimum 350 and Scale 200 give 350.
-                            dischargePressure = Max(suctionPressure, .Offset.Minimum)     'Highest of Ps and lowest Pd (user-defined)
+                            ' bound: Ps 100, Offset.X 350 and Scale 200 give 350.
+                            dischargePressure = Max(suctionPressure, .Offset.X)     'Highest of Ps and lowest Pd (user-defined)
                             minDischarge = suctionPressure + .Scale
                             dischargePressure = RandomBetween(dischargePressure, Max(minDischarge, dischargePressure))
                         End If
@@ -332,7 +332,7 @@ Partial Public Class MainForm
                         '3a. Set 5 suction temperatures to act as base temperatures
                         For index = 2 To 6
                             'Set all array values for future use
-                            stageTemps(index) = RandomBetween(.Points(index).Minimum, .Points(index).Maximum)
+                            stageTemps(index) = RandomBetween(.Points(index).X, .Points(index).Y)
                             'Set equipment
                             If index <= FirstKernel.NumberOfStages Then
                                 ' Stages beyond the kernel's count are skipped, but their
@@ -356,10 +356,10 @@ Partial Public Class MainForm
                         '3b. Move suction pressure sequentially down from the chosen value
                         'For testing points function, don't iterate down in Ps...
                         If .Enabled(modelIndex) Then
-                            ' The step is 1/50 of the distance to Origin.Minimum, at least 1. Ps
-                            ' 300 and Origin.Minimum 50 give a step of 5. The huge step used
+                            ' The step is 1/50 of the distance to Origin.X, at least 1. Ps
+                            ' 300 and Origin.X 50 give a step of 5. The huge step used
                             ' otherwise makes the loop run only once, at the chosen Ps.
-                            stepSize = Max((suctionPressure - .Origin.Minimum) / 50, 1)
+                            stepSize = Max((suctionPressure - .Origin.X) / 50, 1)
                         Else
                             stepSize = 100000000
                         End If

@@ -31,7 +31,7 @@ Partial Public Class MainForm
         End If
         If _dataChanged Then
 
-            Dim MsgBoxInstance As New ACI_Message_Box.ACIMsgBox
+            Dim MsgBoxInstance As New NORLETEC_Message_Box.NORLETECMsgBox
             Dim MsgBoxTitle As String = Helpers._resources.GetString("sMsgBoxTitle")
             Dim MsgBoxText As String = Helpers._resources.GetString("sNotSavedWarning")
             Dim MsgBoxButtons As Integer = 4
@@ -90,15 +90,15 @@ Partial Public Class MainForm
                     ' Config entries are offset by one from grid rows. For example, grid row 3
                     ' uses Config index 4, and the row above it uses index 3. The current row's
                     ' Config values are saved here before they are overwritten.
-                    Dim blnLocationTempBool As Boolean = Helpers.Config.LocationTemp(Grid1.CurrentCell.RowIndex + 1)
-                    Dim sngLocationTempVal As Single = Helpers.Config.LocationTempValue(Grid1.CurrentCell.RowIndex + 1)
-                    Dim blnLocationTempAmb As Boolean = Helpers.Config.LocationTempAmb(Grid1.CurrentCell.RowIndex + 1)
+                    Dim blnLocationTempBool As Boolean = Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1)
+                    Dim sngLocationTempVal As Single = Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1)
+                    Dim blnLocationTempAmb As Boolean = Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1)
                     ' The fitting type is held as a String and turned back with CInt when it is
                     ' written to the other row.
-                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.LocationFittingType(Grid1.CurrentCell.RowIndex + 1), String)
+                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1), String)
                     ' New String copies the characters, so later writes to the shared Config entry
                     ' don't change this saved value.
-                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.LocationEvaluation(Grid1.CurrentCell.RowIndex + 1).sFittingEval)
+                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters)
 
                     Dim cmbobx1 As DataGridViewComboBoxCell
                     Dim cmbobx2 As DataGridViewComboBoxCell
@@ -128,11 +128,11 @@ Partial Public Class MainForm
                     cmbobx1.Value = cmbobx2.Value
                     Grid1.CurrentRow.Cells(6).Value = Grid1.Item(6, Grid1.CurrentCell.RowIndex - 1).Value
 
-                    Helpers.Config.LocationTemp(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LocationTemp(Grid1.CurrentCell.RowIndex)
-                    Helpers.Config.LocationTempValue(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LocationTempValue(Grid1.CurrentCell.RowIndex)
-                    Helpers.Config.LocationTempAmb(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LocationTempAmb(Grid1.CurrentCell.RowIndex)
-                    Helpers.Config.LocationFittingType(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LocationFittingType(Grid1.CurrentCell.RowIndex)
-                    Helpers.Config.LocationEvaluation(Grid1.CurrentCell.RowIndex + 1).sFittingEval = Helpers.Config.LocationEvaluation(Grid1.CurrentCell.RowIndex).sFittingEval
+                    Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex)
+                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Weights(Grid1.CurrentCell.RowIndex)
+                    Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Selected(Grid1.CurrentCell.RowIndex)
+                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Counts(Grid1.CurrentCell.RowIndex)
+                    Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters = Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex).Delimiters
 
                     Grid1.Item(0, Grid1.CurrentCell.RowIndex - 1).Value = strCurrLocationName
                     Grid1.Item(1, Grid1.CurrentCell.RowIndex - 1).Value = blnCurrLocation
@@ -148,11 +148,11 @@ Partial Public Class MainForm
 
                     Grid1.Item(6, Grid1.CurrentCell.RowIndex - 1).Value = strCurrLocationEvaluationType
 
-                    Helpers.Config.LocationTemp(Grid1.CurrentCell.RowIndex) = blnLocationTempBool
-                    Helpers.Config.LocationTempValue(Grid1.CurrentCell.RowIndex) = sngLocationTempVal
-                    Helpers.Config.LocationTempAmb(Grid1.CurrentCell.RowIndex) = blnLocationTempAmb
-                    Helpers.Config.LocationFittingType(Grid1.CurrentCell.RowIndex) = CInt(strLocationInsertedFittingType)
-                    Helpers.Config.LocationEvaluation(Grid1.CurrentCell.RowIndex).sFittingEval = CType(strLocationInsertedEvaluationType, Char())
+                    Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex) = blnLocationTempBool
+                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex) = sngLocationTempVal
+                    Helpers.Config.Selected(Grid1.CurrentCell.RowIndex) = blnLocationTempAmb
+                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex) = CInt(strLocationInsertedFittingType)
+                    Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex).Delimiters = CType(strLocationInsertedEvaluationType, Char())
 
                 End If
 
@@ -170,11 +170,11 @@ Partial Public Class MainForm
                     Dim strCurrLocationFittingType As String = CType(Grid1.CurrentRow.Cells(5).Value, String)
                     Dim strCurrLocationEvaluationType As String = CType(Grid1.CurrentRow.Cells(6).Value, String)
 
-                    Dim blnLocationTempBool As Boolean = Helpers.Config.LocationTemp(Grid1.CurrentCell.RowIndex + 1)
-                    Dim sngLocationTempVal As Single = Helpers.Config.LocationTempValue(Grid1.CurrentCell.RowIndex + 1)
-                    Dim blnLocationTempAmb As Boolean = Helpers.Config.LocationTempAmb(Grid1.CurrentCell.RowIndex + 1)
-                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.LocationFittingType(Grid1.CurrentCell.RowIndex + 1), String)
-                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.LocationEvaluation(Grid1.CurrentCell.RowIndex + 1).sFittingEval)
+                    Dim blnLocationTempBool As Boolean = Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1)
+                    Dim sngLocationTempVal As Single = Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1)
+                    Dim blnLocationTempAmb As Boolean = Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1)
+                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1), String)
+                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters)
 
                     Dim cmbobx1 As DataGridViewComboBoxCell
                     Dim cmbobx2 As DataGridViewComboBoxCell
@@ -200,11 +200,11 @@ Partial Public Class MainForm
                     cmbobx1.Value = cmbobx2.Value
                     Grid1.CurrentRow.Cells(6).Value = Grid1.Item(6, Grid1.CurrentCell.RowIndex + 1).Value
 
-                    Helpers.Config.LocationTemp(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LocationTemp(Grid1.CurrentCell.RowIndex + 2)
-                    Helpers.Config.LocationTempValue(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LocationTempValue(Grid1.CurrentCell.RowIndex + 2)
-                    Helpers.Config.LocationTempAmb(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LocationTempAmb(Grid1.CurrentCell.RowIndex + 2)
-                    Helpers.Config.LocationFittingType(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LocationFittingType(Grid1.CurrentCell.RowIndex + 2)
-                    Helpers.Config.LocationEvaluation(Grid1.CurrentCell.RowIndex + 1).sFittingEval = Helpers.Config.LocationEvaluation(Grid1.CurrentCell.RowIndex + 2).sFittingEval
+                    Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 2)
+                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 2)
+                    Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 2)
+                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 2)
+                    Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters = Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 2).Delimiters
 
                     Grid1.Item(0, Grid1.CurrentCell.RowIndex + 1).Value = strCurrLocationName
                     Grid1.Item(1, Grid1.CurrentCell.RowIndex + 1).Value = blnCurrLocation
@@ -218,11 +218,11 @@ Partial Public Class MainForm
                     cmbobx2.Value = cmbobxTemp.Value
                     Grid1.Item(6, Grid1.CurrentCell.RowIndex + 1).Value = strCurrLocationEvaluationType
 
-                    Helpers.Config.LocationTemp(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempBool
-                    Helpers.Config.LocationTempValue(Grid1.CurrentCell.RowIndex + 2) = sngLocationTempVal
-                    Helpers.Config.LocationTempAmb(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempAmb
-                    Helpers.Config.LocationFittingType(Grid1.CurrentCell.RowIndex + 2) = CInt(strLocationInsertedFittingType)
-                    Helpers.Config.LocationEvaluation(Grid1.CurrentCell.RowIndex + 2).sFittingEval = CType(strLocationInsertedEvaluationType, Char())
+                    Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempBool
+                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 2) = sngLocationTempVal
+                    Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempAmb
+                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 2) = CInt(strLocationInsertedFittingType)
+                    Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 2).Delimiters = CType(strLocationInsertedEvaluationType, Char())
 
                 End If
 
@@ -331,7 +331,7 @@ Partial Public Class MainForm
         Dim strRegistryString(8) As String
         Dim intCount As Integer
         ' The key is opened read-only; this method only reads from it.
-        regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ACI eRCM Evaluator\", False)
+        regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", False)
 
         If regKey.GetValue("Recent Files") Is Nothing = False Then
             ' The loop below reads indices 0 to 8, so the stored value must have at least nine
@@ -395,7 +395,7 @@ Partial Public Class MainForm
 
         Dim regKey As Microsoft.Win32.RegistryKey
         ' Opened writable so SetValue can replace the whole multi-string list in one call.
-        regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\ACI eRCM Evaluator\", True)
+        regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
         regKey.SetValue("Recent Files", strRegistryString, Microsoft.Win32.RegistryValueKind.MultiString)
         regKey.Close()
     End Sub

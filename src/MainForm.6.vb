@@ -371,10 +371,10 @@ Partial Public Class MainForm
             ' Config arrays are used from 1 to 50, while grid rows run from 0 to 49.
             For counter = 1 To 50
                 For inner = 1 To 512
-                    .Tokens(counter).NameChars = "".ToCharArray()
-                    .Tokens(counter).DataChars = "".ToCharArray()
+                    .Tokens(counter).Delimiters = "".ToCharArray()
+                    .Tokens(counter).Quotes = "".ToCharArray()
                 Next
-                .Tokens(counter).Text = ""
+                .Tokens(counter).Value = ""
                 .Enabled(counter) = False
                 .Counts(counter) = -1
                 .Selected(counter) = False

@@ -19,7 +19,7 @@ Partial Public Class MainForm
     Friend WithEvents UnitConvert3 As UnitConversion.UnitConvert
 
     Private Sub OnOpenLegacyFileClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpenLegacy.Click
-        Dim promptBox As New ACI_Message_Box.ACIMsgBox
+        Dim promptBox As New NORLETEC_Message_Box.NORLETECMsgBox
 
         Me.OpenFileDialog.Filter = "Legacy eRCM Evaluator file (*.eef)|*.eef"
         Me.OpenFileDialog.FileName = ""
@@ -56,14 +56,14 @@ Partial Public Class MainForm
         'This function checks that the file to be opened is a valid eRCM eval file
         'It will also protect against someone trying to load some arbitrary binary file.
 
-        Dim letter(19) As Char
+        Dim letter(24) As Char
         Try
-            ' The first character is skipped and the next 20 must match the header text exactly,
-            ' so a file shorter than 21 characters or with any other text is rejected.
+            ' The first character (the length prefix) is skipped and the next 25 must match the
+            ' header text that SaveFile writes, so any other file is rejected.
             Using reader As BinaryReader = New BinaryReader(File.OpenRead(fileName))
                 reader.ReadChar()
-                letter = reader.ReadChars(20)
-                If String.Equals(New String(letter), "ACI's eRCM Evaluator") Then
+                letter = reader.ReadChars(25)
+                If String.Equals(New String(letter), "NORLETEC's eRCM Evaluator") Then
                     Return True
                 End If
             End Using
@@ -78,7 +78,7 @@ Partial Public Class MainForm
     Private Sub LoadEvaluatorFile()
         'Open a previously saved evaluator file
         'If it is a legacy file use OnOpenLegacyFileClick instead
-        Dim promptBox As New ACI_Message_Box.ACIMsgBox
+        Dim promptBox As New NORLETEC_Message_Box.NORLETECMsgBox
         Dim letter(19) As Char
         Dim value As String
         ' Every exit path below resets this flag. An early exit that misses it would leave the
@@ -131,7 +131,7 @@ Partial Public Class MainForm
                         ' loop below reuses those same controls for values.
                         Dim unitControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(7 + 2 * index)), UnitConversion.UnitConvert)
                         value = reader.ReadString.ToString
-                        .Buffers(index).UnitName = value.ToCharArray()
+                        .Buffers(index).Data = value.ToCharArray()
                         unitControl.DisplayUnit = Trim(value)
                     Next
 
@@ -148,44 +148,44 @@ Partial Public Class MainForm
                     ' Each Single goes through ToString and ParseSingle in the current culture.
                     ' Anything unparseable becomes 0.
                     value = reader.ReadSingle().ToString
-                    .Origin.Low = ParseSingle(value)
-                    UnitConvert0.DisplayValue = Format(.Origin.Low, "####0.00")
+                    .Origin.X = ParseSingle(value)
+                    UnitConvert0.DisplayValue = Format(.Origin.X, "####0.00")
                     value = reader.ReadSingle().ToString
-                    .Origin.High = ParseSingle(value)
-                    UnitConvert1.DisplayValue = Format(.Origin.High, "####0.00")
+                    .Origin.Y = ParseSingle(value)
+                    UnitConvert1.DisplayValue = Format(.Origin.Y, "####0.00")
 
                     value = reader.ReadSingle().ToString
-                    .Offset.Low = ParseSingle(value)
-                    UnitConvert2.DisplayValue = Format(.Offset.Low, "####0.00")
+                    .Offset.X = ParseSingle(value)
+                    UnitConvert2.DisplayValue = Format(.Offset.X, "####0.00")
                     value = reader.ReadSingle().ToString
-                    .Offset.High = ParseSingle(value)
-                    UnitConvert3.DisplayValue = Format(.Offset.High, "####0.00")
+                    .Offset.Y = ParseSingle(value)
+                    UnitConvert3.DisplayValue = Format(.Offset.Y, "####0.00")
 
                     value = reader.ReadSingle.ToString
-                    .MinBounds.Low = ParseSingle(value)
-                    UnitConvert4.DisplayValue = CStr(Format(.MinBounds.Low, "###0"))
+                    .MinBounds.X = ParseSingle(value)
+                    UnitConvert4.DisplayValue = CStr(Format(.MinBounds.X, "###0"))
                     value = reader.ReadSingle.ToString
-                    .MinBounds.High = ParseSingle(value)
-                    UnitConvert5.DisplayValue = Format(.MinBounds.High, "###0")
+                    .MinBounds.Y = ParseSingle(value)
+                    UnitConvert5.DisplayValue = Format(.MinBounds.Y, "###0")
 
                     value = reader.ReadSingle.ToString
-                    .MaxBounds.Low = ParseSingle(value)
-                    UnitConvert6.DisplayValue = Format(.MaxBounds.Low, "##0.0")
+                    .MaxBounds.X = ParseSingle(value)
+                    UnitConvert6.DisplayValue = Format(.MaxBounds.X, "##0.0")
                     value = reader.ReadSingle.ToString
-                    .MaxBounds.High = ParseSingle(value)
-                    UnitConvert7.DisplayValue = Format(.MaxBounds.High, "##0.0")
+                    .MaxBounds.Y = ParseSingle(value)
+                    UnitConvert7.DisplayValue = Format(.MaxBounds.Y, "##0.0")
 
                     For index = 1 To 6
                         ' Low values go to UnitConvert8, 10 … 18 and high values to 9, 11 … 19.
                         ' For example, index 3 uses UnitConvert12 and 13.
                         Dim unitControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(6 + 2 * index)), UnitConversion.UnitConvert)
                         value = reader.ReadSingle.ToString
-                        .Points(index).Low = ParseSingle(value)
-                        unitControl.DisplayValue = Format(.Points(index).Low, "##0.0")
+                        .Points(index).X = ParseSingle(value)
+                        unitControl.DisplayValue = Format(.Points(index).X, "##0.0")
                         Dim highControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(7 + 2 * index)), UnitConversion.UnitConvert)
                         value = reader.ReadSingle.ToString
-                        .Points(index).High = ParseSingle(value)
-                        highControl.DisplayValue = Format(.Points(index).High, "##0.0")
+                        .Points(index).Y = ParseSingle(value)
+                        highControl.DisplayValue = Format(.Points(index).Y, "##0.0")
                     Next
 
 
@@ -194,11 +194,11 @@ Partial Public Class MainForm
                     Math.Min(2, Math.Max(0, CInt(value)))
                     ComboBox1.SelectedIndex = .Revision
                     value = reader.ReadSingle.ToString
-                    .Anchor.Low = CSng(value)
-                    UnitConvert20.DisplayValue = Format(.Anchor.Low, "##0.0")
+                    .Anchor.X = CSng(value)
+                    UnitConvert20.DisplayValue = Format(.Anchor.X, "##0.0")
                     value = reader.ReadSingle.ToString
-                    .Anchor.High = CSng(value)
-                    UnitConvert21.DisplayValue = Format(.Anchor.High, "##0.0")
+                    .Anchor.Y = CSng(value)
+                    UnitConvert21.DisplayValue = Format(.Anchor.Y, "##0.0")
 
                     For index = 1 To 50
                         ' There are 50 records of four fields each, in this order: enabled, count,

@@ -27,7 +27,7 @@ Partial Public Class MainForm
                                 line = GetPathPart(Helpers._filePath, True) & GetPathPart(line, False)
                             End If
                         End If
-                        .Tokens(i).Title = line.ToCharArray()
+                        .Tokens(i).Delimiters = line.ToCharArray()
                         PopulateLoadSteps(i)
                     Next i
 
@@ -35,32 +35,32 @@ Partial Public Class MainForm
 
                     Call SetImperialUnits()
                     line = reader.ReadLine()
-                    .Origin.English = ParseSingle(line)
+                    .Origin.X = ParseSingle(line)
                     ' Formatting and then converting back rounds only the displayed value, e.g.
                     ' 12.3456 shows as 12.35. The value in Config keeps full precision.
-                    UnitConvert0.DisplayValue = CSng(Format(.Origin.English, "####0.00"))
+                    UnitConvert0.DisplayValue = CSng(Format(.Origin.X, "####0.00"))
                     line = reader.ReadLine()
-                    .Origin.Metric = ParseSingle(line)
-                    UnitConvert1.DisplayValue = CSng(Format(.Origin.Metric, "####0.00"))
+                    .Origin.Y = ParseSingle(line)
+                    UnitConvert1.DisplayValue = CSng(Format(.Origin.Y, "####0.00"))
                     line = reader.ReadLine()
-                    .Offset.English = ParseSingle(line)
-                    UnitConvert2.DisplayValue = CSng(Format(.Offset.English, "####0.00"))
+                    .Offset.X = ParseSingle(line)
+                    UnitConvert2.DisplayValue = CSng(Format(.Offset.X, "####0.00"))
                     line = reader.ReadLine()
-                    .Offset.Metric = ParseSingle(line)
-                    UnitConvert3.DisplayValue = CSng(Format(.Offset.Metric, "####0.00"))
+                    .Offset.Y = ParseSingle(line)
+                    UnitConvert3.DisplayValue = CSng(Format(.Offset.Y, "####0.00"))
                     line = reader.ReadLine()
-                    .MinBounds.English = ParseSingle(line)
+                    .MinBounds.X = ParseSingle(line)
                     ' These bounds show as whole numbers, e.g. 1499.6 shows as 1500.
-                    UnitConvert4.DisplayValue = CSng(Format(.MinBounds.English, "###0"))
+                    UnitConvert4.DisplayValue = CSng(Format(.MinBounds.X, "###0"))
                     line = reader.ReadLine()
-                    .MinBounds.Metric = ParseSingle(line)
-                    UnitConvert5.DisplayValue = CSng(Format(.MinBounds.Metric, "###0"))
+                    .MinBounds.Y = ParseSingle(line)
+                    UnitConvert5.DisplayValue = CSng(Format(.MinBounds.Y, "###0"))
                     line = reader.ReadLine()
-                    .MaxBounds.English = ParseSingle(line)
-                    UnitConvert6.DisplayValue = CSng(Format(.MaxBounds.English, "##0.0"))
+                    .MaxBounds.X = ParseSingle(line)
+                    UnitConvert6.DisplayValue = CSng(Format(.MaxBounds.X, "##0.0"))
                     line = reader.ReadLine()
-                    .MaxBounds.Metric = ParseSingle(line)
-                    UnitConvert7.DisplayValue = CSng(Format(.MaxBounds.Metric, "##0.0"))
+                    .MaxBounds.Y = ParseSingle(line)
+                    UnitConvert7.DisplayValue = CSng(Format(.MaxBounds.Y, "##0.0"))
 
                     For i = 1 To 6
                         Dim uc As UnitConvert
@@ -69,12 +69,12 @@ Partial Public Class MainForm
                         ' values, the same mapping CopyControlsToState uses.
                         uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
                         line = reader.ReadLine()
-                        .Points(i).English = ParseSingle(line)
-                        uc.DisplayValue = CSng(Format(.Points(i).English, "##0.0"))
+                        .Points(i).X = ParseSingle(line)
+                        uc.DisplayValue = CSng(Format(.Points(i).X, "##0.0"))
                         uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(7 + (2 * i)))), UnitConvert)
                         line = reader.ReadLine()
-                        .Points(i).Metric = ParseSingle(line)
-                        uc.DisplayValue = CSng(Format(.Points(i).Metric, "##0.0"))
+                        .Points(i).Y = ParseSingle(line)
+                        uc.DisplayValue = CSng(Format(.Points(i).Y, "##0.0"))
                     Next i
                     line = reader.ReadLine()
                     ' CInt rounds to the nearest integer. The result becomes
@@ -88,11 +88,11 @@ Partial Public Class MainForm
                     ' pair is missing, the values below keep whatever they held before.
                     If reader.Peek() <> -1 Then
                         line = reader.ReadLine()
-                        .Anchor.English = ParseSingle(line)
-                        UnitConvert20.DisplayValue = CSng(Format(.Anchor.English, "##0.0"))
+                        .Anchor.X = ParseSingle(line)
+                        UnitConvert20.DisplayValue = CSng(Format(.Anchor.X, "##0.0"))
                         line = reader.ReadLine()
-                        .Anchor.Metric = ParseSingle(line)
-                        UnitConvert21.DisplayValue = CSng(Format(.Anchor.Metric, "##0.0"))
+                        .Anchor.Y = ParseSingle(line)
+                        UnitConvert21.DisplayValue = CSng(Format(.Anchor.Y, "##0.0"))
                         If reader.Peek() <> -1 Then
                             For i = 1 To 10
                                 line = reader.ReadLine()
@@ -155,7 +155,7 @@ Partial Public Class MainForm
         ' Grid rows 0 to 9 match Config entries 1 to 10, because the Config arrays are indexed
         ' from 1. This runs only after a load that succeeded.
         For i = 0 To 9
-            Grid1.Item(7, i).Value = New String(Helpers.Config.Tokens(i + 1).Title)
+            Grid1.Item(6, i).Value = New String(Helpers.Config.Tokens(i + 1).Delimiters)
         Next i
         Call RefreshGrid2()
         _dataChanged = False
@@ -228,7 +228,7 @@ Partial Public Class MainForm
                 writer.Write("NORLETEC's eRCM Evaluator")
                 With Helpers.Config
                     For i = 1 To 50
-                        value = New String(.Tokens(i).Title)
+                        value = New String(.Tokens(i).Delimiters)
                         ' An empty title becomes a single space, so every entry is written as a
                         ' non-empty string.
                         If value = Nothing Then writer.Write(" ") Else writer.Write(value)
@@ -238,7 +238,7 @@ Partial Public Class MainForm
                     value = New String(.Terminators)
                     writer.Write(value)
                     For i = 1 To 6
-                        value = New String(.Buffers(i).Unit)
+                        value = New String(.Buffers(i).Data)
                         writer.Write(value)
                     Next i
                     value = New String(.Suffix)
@@ -248,22 +248,22 @@ Partial Public Class MainForm
                     value = New String(.Codes)
                     writer.Write(value)
 
-                    writer.Write(.Origin.English)
-                    writer.Write(.Origin.Metric)
-                    writer.Write(.Offset.English)
-                    writer.Write(.Offset.Metric)
-                    writer.Write(.MinBounds.English)
-                    writer.Write(.MinBounds.Metric)
-                    writer.Write(.MaxBounds.English)
-                    writer.Write(.MaxBounds.Metric)
+                    writer.Write(.Origin.X)
+                    writer.Write(.Origin.Y)
+                    writer.Write(.Offset.X)
+                    writer.Write(.Offset.Y)
+                    writer.Write(.MinBounds.X)
+                    writer.Write(.MinBounds.Y)
+                    writer.Write(.MaxBounds.X)
+                    writer.Write(.MaxBounds.Y)
 
                     For i = 1 To 6
-                        writer.Write(.Points(i).English)
-                        writer.Write(.Points(i).Metric)
+                        writer.Write(.Points(i).X)
+                        writer.Write(.Points(i).Y)
                     Next i
                     writer.Write(.Revision)
-                    writer.Write(.Anchor.English)
-                    writer.Write(.Anchor.Metric)
+                    writer.Write(.Anchor.X)
+                    writer.Write(.Anchor.Y)
                     For i = 1 To 50
                         writer.Write(.Enabled(i))
                         ' A zero count is written as -1, and the in-memory state is changed as
@@ -283,7 +283,7 @@ Partial Public Class MainForm
                     writer.Write(.Width)
                     writer.Write(.IsValid)
                     For i = 1 To 50
-                        value = New String(.Tokens(i).gsExcDesc)
+                        value = New String(.Tokens(i).Quotes)
                         If value = Nothing Then writer.Write(" ") Else writer.Write(value)
                     Next i
                 End With
@@ -302,23 +302,23 @@ Partial Public Class MainForm
 
         With Helpers.Config
 
-            .Origin.English = UnitConvert0.ReturnValue
-            .Origin.Metric = UnitConvert1.ReturnValue
-            .Offset.English = UnitConvert2.ReturnValue
-            .Offset.Metric = UnitConvert3.ReturnValue
-            .MinBounds.English = UnitConvert4.ReturnValue
-            .MinBounds.Metric = UnitConvert5.ReturnValue
-            .MaxBounds.English = UnitConvert6.ReturnValue
-            .MaxBounds.Metric = UnitConvert7.ReturnValue
+            .Origin.X = UnitConvert0.ReturnValue
+            .Origin.Y = UnitConvert1.ReturnValue
+            .Offset.X = UnitConvert2.ReturnValue
+            .Offset.Y = UnitConvert3.ReturnValue
+            .MinBounds.X = UnitConvert4.ReturnValue
+            .MinBounds.Y = UnitConvert5.ReturnValue
+            .MaxBounds.X = UnitConvert6.ReturnValue
+            .MaxBounds.Y = UnitConvert7.ReturnValue
             For i = 1 To 6
                 uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
-                .Points(i).English = uc.ReturnValue
+                .Points(i).X = uc.ReturnValue
                 uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(7 + (2 * i)))), UnitConvert)
-                .Points(i).Metric = uc.ReturnValue
+                .Points(i).Y = uc.ReturnValue
             Next i
             .Revision = ComboBox1.SelectedIndex
-            .Anchor.English = UnitConvert20.ReturnValue
-            .Anchor.Metric = UnitConvert21.ReturnValue
+            .Anchor.X = UnitConvert20.ReturnValue
+            .Anchor.Y = UnitConvert21.ReturnValue
             .Scale = UnitConvert22.ReturnValue
             ' The unit text currently chosen on these controls is saved in these fields so that
             ' the unit selections are kept.
@@ -329,7 +329,7 @@ Partial Public Class MainForm
                 ' are stored.
                 uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
                 unit = uc.DisplayUnit
-                .Buffers(i).Unit = unit.ToCharArray()
+                .Buffers(i).Data = unit.ToCharArray()
             Next i
             .Suffix = UnitConvert21.DisplayUnit.ToCharArray()
             .Prefix = UnitConvert22.DisplayUnit.ToCharArray()

@@ -22,18 +22,18 @@ Partial Public Class MainForm
 
         Select Case e.ColumnIndex
             Case 1   'Name of Unit
-                Helpers.Config.UnitIncluded(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
+                Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
                 ' An unchecked unit is stored with value 0 and its value cell is locked until it
                 ' is checked again.
                 If Grid1.CurrentCell.Value = False Then
                     'Make operational category blank and set value to zero
                     Grid1(2, Grid1.CurrentCell.RowIndex).ReadOnly = True
                     Grid1(2, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.LightGray
-                    Helpers.Config.UnitValues(Grid1.CurrentCell.RowIndex + 1) = 0
+                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = 0
                 Else
                     Grid1(2, Grid1.CurrentCell.RowIndex).ReadOnly = False
                     Grid1(2, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.White
-                    Helpers.Config.UnitValues(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(CStr(Grid1(2, e.RowIndex).Value))
+                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(CStr(Grid1(2, e.RowIndex).Value))
                 End If
                 Grid1.EndEdit()
             Case 2  'Units
@@ -42,7 +42,7 @@ Partial Public Class MainForm
                 ' label.
                 If Value = "" Or Value = Nothing Then
                     'Insert a zero if user tries to erase value
-                    Helpers.Config.UnitValues(Grid1.CurrentCell.RowIndex + 1) = 0
+                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = 0
                     _dataChanged = True
                     Exit Sub
                 Else
@@ -50,16 +50,16 @@ Partial Public Class MainForm
                     If ParseSingle(Grid1(e.ColumnIndex, e.RowIndex).Value) > CSng(5000) Then    'Limit of 5000 psi
                         'EDITED:  03/28/13 This should no longer be needed...data cannot be entered if the value is greater than this
                         Grid1(e.ColumnIndex, e.RowIndex).Value = 5000    'Limit of 5000 psi
-                        Helpers.Config.UnitValues(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
+                        Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
                     ElseIf ParseSingle(Grid1(e.ColumnIndex, e.RowIndex).Value) < CSng(0) Then
                         Grid1(e.ColumnIndex, e.RowIndex).Value = 0
-                        Helpers.Config.UnitValues(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
+                        Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
                     Else
-                        Helpers.Config.UnitValues(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(Grid1.CurrentCell.Value)
+                        Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(Grid1.CurrentCell.Value)
                     End If
                 End If
             Case 3  'Experience Consequence
-                Helpers.Config.ExperienceConsequence(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
+                Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
                 Grid1.EndEdit()
             Case 4  'Recovery Consequence  
                 ' Without a recovery consequence the mechanism is stored as -1 and its cell is
@@ -68,7 +68,7 @@ Partial Public Class MainForm
                     'Make recovery mechanism blank and set value to -1
                     Grid1(5, Grid1.CurrentCell.RowIndex).ReadOnly = True
                     Grid1(5, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.LightGray
-                    Helpers.Config.RecoveryMechanism(Grid1.CurrentCell.RowIndex + 1) = -1
+                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = -1
                     Grid1.EndEdit()
                 Else
                     'Set recovery mechanism to the chosen value
@@ -79,7 +79,7 @@ Partial Public Class MainForm
                     ' matches, the stored value stays as it was.
                     For x = 0 To cbo1.Items.Count - 1
                         If cbo1.Value = cbo1.Items(x) Then
-                            Helpers.Config.RecoveryMechanism(Grid1.CurrentCell.RowIndex + 1) = x
+                            Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = x
                             Exit For
                         End If
                     Next
@@ -97,11 +97,11 @@ Partial Public Class MainForm
                 ' Both no match and the item at index 0 store -1. The early exit skips hiding the
                 ' progress bar and label.
                 If Value = "" Or x = 0 Then
-                    Helpers.Config.RecoveryMechanism(Grid1.CurrentCell.RowIndex + 1) = -1
+                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = -1
                     _dataChanged = True
                     Exit Sub
                 Else
-                    Helpers.Config.RecoveryMechanism(Grid1.CurrentCell.RowIndex + 1) = x
+                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = x
                 End If
             Case 7  'System Description
                 Value = Grid1.CurrentCell.Value
@@ -110,7 +110,7 @@ Partial Public Class MainForm
                 If Value = Nothing Then
                     Value = ""
                 End If
-                Helpers.Config.SystemDescriptions(Grid1.CurrentCell.RowIndex + 1).Text = Value.ToCharArray
+                Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters = Value.ToCharArray
 
         End Select
         ' Columns not listed above, such as 6, only mark the data as changed.
@@ -177,7 +177,7 @@ Partial Public Class MainForm
                 Try
                     myStream = SaveFileDialog.OpenFile()
                 Catch ex As Exception
-                    Dim errorBox As New ACI_Message_Box.ACIMsgBox
+                    Dim errorBox As New NORLETEC_Message_Box.NORLETECMsgBox
                     errorBox.Display("Failed to save file: " & ex.Message, MsgBoxStyle.OkOnly, "eRCM Evaluator", "", "Ok", "", Nothing, Nothing)
                     Exit Sub
                 End Try
@@ -188,7 +188,7 @@ Partial Public Class MainForm
             Try
                 myStream = File.Open(Helpers._filePath, IO.FileMode.OpenOrCreate)
             Catch ex As Exception
-                Dim errorBox As New ACI_Message_Box.ACIMsgBox
+                Dim errorBox As New NORLETEC_Message_Box.NORLETECMsgBox
                 errorBox.Display("Failed to save file: " & ex.Message, MsgBoxStyle.OkOnly, "eRCM Evaluator", "", "Ok", "", Nothing, Nothing)
                 Exit Sub
             End Try
@@ -227,10 +227,10 @@ Partial Public Class MainForm
         Try
             ' The manual opens through the program Windows associates with .pdf. Any failure shows
             ' the message below.
-            Process.Start(AppHost.Application2.Info.DirectoryPath & "\eRCM Evaluator Manual.pdf")
+            Process.Start(My.Application.Info.DirectoryPath & "\eRCM Evaluator Manual.pdf")
         Catch ex As Exception
             Dim s As String = "Unable to open the software manual. Verify that you have Adobe Reader installed and that the manual is located in the installation directory of this program."
-            Dim errorBox As New ACI_Message_Box.ACIMsgBox
+            Dim errorBox As New NORLETEC_Message_Box.NORLETECMsgBox
             errorBox.Display(s, MsgBoxStyle.OkOnly, "eRCM Evaluator", "", Helpers._resources.GetString("sOk"), "", Nothing, Nothing)
         End Try
     End Sub

@@ -1,0 +1,60 @@
+Imports System.Threading
+
+''' <summary>
+''' Runs test bodies on one STA thread and answers modal dialogs the way a user would.
+''' </summary>
+Module UiHelpers
+    Friend Const KeyPath As String = "Software\NORLETEC eRCM Evaluator\"
+
+    Friend Sub RunOnSta(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    body()
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Clears the program's registry key, then creates it as the start does.</summary>
+    Friend Sub FreshRegistry(Optional ByVal licenseAccepted As Boolean = True)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(KeyPath, False)
+        Evaluator.My.MyApplication.PrepareStart()
+        If licenseAccepted Then Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyPath, True).SetValue("LicenseAccept", "1")
+    End Sub
+
+    Friend Function RegistryValue(ByVal name As String) As String
+        Return CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyPath).GetValue(name))
+    End Function
+
+    ''' <summary>
+    ''' Once a visible form of type T (and named name, when given) opens, hands it to answer (once).
+    ''' Message boxes are forms named "MessageBoxForm" under Mono; their text is the form's Text.
+    ''' </summary>
+    Friend Sub WhenShown(Of T As Form)(ByVal answer As Action(Of T), Optional ByVal name As String = Nothing)
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If TypeOf f Is T AndAlso f.Visible AndAlso (name Is Nothing OrElse f.GetType().Name = name) Then
+                                           timer.Stop()
+                                           answer(CType(f, T))
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>Closes the next message box that opens and returns what it said (through the list).</summary>
+    Friend Sub AnswerMessage(ByVal said As List(Of String))
+        WhenShown(Of Form)(Sub(f)
+                               said.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
+                               f.Close()
+                           End Sub, "MessageBoxForm")
+    End Sub
+End Module
