@@ -128,7 +128,7 @@ Partial Public Class MainForm
 						ResetForm()
 						' _fileName gets the folder without its trailing backslash, and _filePath
 						' gets the full path. Example: "C:\Data\a.eef2" gives "C:\Data".
-						pos = fileName.LastIndexOf("\")
+						pos = fileName.LastIndexOf(Path.DirectorySeparatorChar)
 						Helpers._fileName = Strings.Left(fileName, pos)
 						Helpers._filePath = fileName
 						LoadEvaluatorFile()
@@ -155,7 +155,7 @@ Partial Public Class MainForm
 			ShortenPath = shortened
 		Else
 			shortened = ""
-			parts = Split(fullPath, "\")
+			parts = Split(fullPath, Path.DirectorySeparatorChar)
 			' Middle folders become "..." one at a time, from left to right, until the path fits.
 			' The first part (the drive) and the last part (the file name) are kept. Example:
 			' "C:\Users\Projects\Documents\file.txt" (36 chars) with maxLength 30 becomes
@@ -163,7 +163,7 @@ Partial Public Class MainForm
 			' loop never runs and "" is returned.
 			For i = 1 To UBound(parts) - 1
 				parts(i) = "..."
-				shortened = Join(parts, "\")
+				shortened = Join(parts, Path.DirectorySeparatorChar)
 				If Len(shortened) <= maxLength Then
 					Exit For
 				End If

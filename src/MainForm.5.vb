@@ -432,7 +432,7 @@ Partial Public Class MainForm
         mnuRecent1.Text = Helpers._filePath
         For i As Integer = 0 To 8
             ' Items with empty text are hidden, so empty slots don't show as blank menu entries.
-            If mnuRecentFiles.DropDownItems(i).Text.Length >= 1 Then
+            If Len(mnuRecentFiles.DropDownItems(i).Text) >= 1 Then
                 mnuRecentFiles.DropDownItems(i).Visible = True
             Else
                 mnuRecentFiles.DropDownItems(i).Visible = False

@@ -79,7 +79,7 @@ Partial Public Class MainForm
         ' Relies on the first nine DropDownItems being mnuPlaces1 to mnuPlaces9 in that order.
         ' Empty slots are hidden.
         For counter As Integer = 0 To 8
-            If mnuRecentPlaces.DropDownItems.Item(counter).Text.Length >= 1 Then
+            If Len(mnuRecentPlaces.DropDownItems.Item(counter).Text) >= 1 Then
                 mnuRecentPlaces.DropDownItems.Item(counter).Visible = True
             Else
                 mnuRecentPlaces.DropDownItems.Item(counter).Visible = False

@@ -28,7 +28,7 @@ Partial Public Class MainForm
             _fileTitle = System.IO.Path.GetFileNameWithoutExtension(Me.OpenFileDialog.FileName)
             ' _fileName gets the folder without its trailing backslash. For example,
             ' C:\data\run.eef gives C:\data, while _filePath keeps the full path.
-            Dim separatorIndex As Integer = Me.OpenFileDialog.FileName.LastIndexOf("\")
+            Dim separatorIndex As Integer = Me.OpenFileDialog.FileName.LastIndexOf(Path.DirectorySeparatorChar)
             Helpers._fileName = Strings.Left(Me.OpenFileDialog.FileName, separatorIndex)
             Helpers._filePath = Me.OpenFileDialog.FileName
             AddRecentPlace()
@@ -149,31 +149,31 @@ Partial Public Class MainForm
                     ' Anything unparseable becomes 0.
                     value = reader.ReadSingle().ToString
                     .Origin.X = ParseSingle(value)
-                    UnitConvert0.DisplayValue = Format(.Origin.X, "####0.00")
+                    UnitConvert0.ReturnValue = Format(.Origin.X, "####0.00")
                     value = reader.ReadSingle().ToString
                     .Origin.Y = ParseSingle(value)
-                    UnitConvert1.DisplayValue = Format(.Origin.Y, "####0.00")
+                    UnitConvert1.ReturnValue = Format(.Origin.Y, "####0.00")
 
                     value = reader.ReadSingle().ToString
                     .Offset.X = ParseSingle(value)
-                    UnitConvert2.DisplayValue = Format(.Offset.X, "####0.00")
+                    UnitConvert2.ReturnValue = Format(.Offset.X, "####0.00")
                     value = reader.ReadSingle().ToString
                     .Offset.Y = ParseSingle(value)
-                    UnitConvert3.DisplayValue = Format(.Offset.Y, "####0.00")
+                    UnitConvert3.ReturnValue = Format(.Offset.Y, "####0.00")
 
                     value = reader.ReadSingle.ToString
                     .MinBounds.X = ParseSingle(value)
-                    UnitConvert4.DisplayValue = CStr(Format(.MinBounds.X, "###0"))
+                    UnitConvert4.ReturnValue = CStr(Format(.MinBounds.X, "###0"))
                     value = reader.ReadSingle.ToString
                     .MinBounds.Y = ParseSingle(value)
-                    UnitConvert5.DisplayValue = Format(.MinBounds.Y, "###0")
+                    UnitConvert5.ReturnValue = Format(.MinBounds.Y, "###0")
 
                     value = reader.ReadSingle.ToString
                     .MaxBounds.X = ParseSingle(value)
-                    UnitConvert6.DisplayValue = Format(.MaxBounds.X, "##0.0")
+                    UnitConvert6.ReturnValue = Format(.MaxBounds.X, "##0.0")
                     value = reader.ReadSingle.ToString
                     .MaxBounds.Y = ParseSingle(value)
-                    UnitConvert7.DisplayValue = Format(.MaxBounds.Y, "##0.0")
+                    UnitConvert7.ReturnValue = Format(.MaxBounds.Y, "##0.0")
 
                     For index = 1 To 6
                         ' Low values go to UnitConvert8, 10 … 18 and high values to 9, 11 … 19.
@@ -181,11 +181,11 @@ Partial Public Class MainForm
                         Dim unitControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(6 + 2 * index)), UnitConversion.UnitConvert)
                         value = reader.ReadSingle.ToString
                         .Points(index).X = ParseSingle(value)
-                        unitControl.DisplayValue = Format(.Points(index).X, "##0.0")
+                        unitControl.ReturnValue = Format(.Points(index).X, "##0.0")
                         Dim highControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(7 + 2 * index)), UnitConversion.UnitConvert)
                         value = reader.ReadSingle.ToString
                         .Points(index).Y = ParseSingle(value)
-                        highControl.DisplayValue = Format(.Points(index).Y, "##0.0")
+                        highControl.ReturnValue = Format(.Points(index).Y, "##0.0")
                     Next
 
 
@@ -195,10 +195,10 @@ Partial Public Class MainForm
                     ComboBox1.SelectedIndex = .Revision
                     value = reader.ReadSingle.ToString
                     .Anchor.X = CSng(value)
-                    UnitConvert20.DisplayValue = Format(.Anchor.X, "##0.0")
+                    UnitConvert20.ReturnValue = Format(.Anchor.X, "##0.0")
                     value = reader.ReadSingle.ToString
                     .Anchor.Y = CSng(value)
-                    UnitConvert21.DisplayValue = Format(.Anchor.Y, "##0.0")
+                    UnitConvert21.ReturnValue = Format(.Anchor.Y, "##0.0")
 
                     For index = 1 To 50
                         ' There are 50 records of four fields each, in this order: enabled, count,
@@ -214,7 +214,7 @@ Partial Public Class MainForm
                     Next
                     value = reader.ReadSingle.ToString
                     .Scale = CSng(value)
-                    UnitConvert22.DisplayValue = Format(.Scale, "##########0.0")
+                    UnitConvert22.ReturnValue = Format(.Scale, "##########0.0")
 
                     ' Older files may end after the scale value. Each trailing block is read only
                     ' while bytes remain, so a file with the first block but not the second still
@@ -332,7 +332,7 @@ Partial Public Class MainForm
                     End If
                     Grid1(6, index).Value = New String(Helpers.Config.Tokens(index + 1).Delimiters)
                 Next
-                UnitConvert22.DisplayValue = Format(.Scale, "#########0.0")
+                UnitConvert22.ReturnValue = Format(.Scale, "#########0.0")
 
             End With
         Catch ex As Exception

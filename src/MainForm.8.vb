@@ -211,7 +211,7 @@ Partial Public Class MainForm
         messageBox = New NORLETEC_Message_Box.NORLETECMsgBox
         Text = "NORLETEC's eRCM Evaluator Software  File: " & ShortenPath(Helpers._filePath, 80)
 
-        If Not File.Exists(Helpers._filePath) Then 'ReadOnly
+        If File.Exists(Helpers._filePath) Then 'ReadOnly
             If (GetAttr(Helpers._filePath) And FileAttribute.ReadOnly) <> 0 Then
                 messageBox.Display(Helpers._resources.GetString("sSaveError00"), MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"), "", Nothing, Nothing)
                 Exit Sub

@@ -138,7 +138,7 @@ Partial Public Class MainForm
 
         Dim NextPosition As Integer
         If SaveFileDialog.ShowDialog = DialogResult.OK Then
-            NextPosition = SaveFileDialog.FileName.LastIndexOf("\")
+            NextPosition = SaveFileDialog.FileName.LastIndexOf(Path.DirectorySeparatorChar)
             ' This keeps the folder part only. For example, C:\a\b.eef2 gives C:\a.
             Helpers._fileName = Strings.Left(SaveFileDialog.FileName, NextPosition)
             Helpers._filePath = SaveFileDialog.FileName
@@ -168,7 +168,7 @@ Partial Public Class MainForm
             SaveFileDialog.Filter = "eRCM Evaluator File 2 (*.eef2)|*.eef2"
             SaveFileDialog.FileName = ""
             If SaveFileDialog.ShowDialog() = DialogResult.OK Then
-                Dim nextposition As Integer = SaveFileDialog.FileName.LastIndexOf("\")
+                Dim nextposition As Integer = SaveFileDialog.FileName.LastIndexOf(Path.DirectorySeparatorChar)
                 Helpers._fileName = Strings.Left(SaveFileDialog.FileName, nextposition)
                 Helpers._filePath = SaveFileDialog.FileName
                 AddRecentPlace()
@@ -212,7 +212,7 @@ Partial Public Class MainForm
             ResetForm()
             Helpers._filePath = OpenFileDialog.FileName
             Dim s As String = OpenFileDialog.FileName
-            Dim NextPosition As Integer = s.LastIndexOf("\")
+            Dim NextPosition As Integer = s.LastIndexOf(Path.DirectorySeparatorChar)
             Helpers._fileName = Strings.Left(OpenFileDialog.FileName, NextPosition)
             LoadEvaluatorFile()
             AddRecentFile()

@@ -1,5 +1,8 @@
 Imports System.Threading
 
+' The tests share one registry key and the program's module state, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs test bodies on one STA thread and answers modal dialogs the way a user would.
 ''' </summary>
@@ -56,5 +59,21 @@ Module UiHelpers
                                said.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
                                f.Close()
                            End Sub, "MessageBoxForm")
+    End Sub
+
+    ''' <summary>Answers the next message box with the button captioned button; adds its text to said.</summary>
+    Friend Sub AnswerMessageWith(ByVal button As String, ByVal said As List(Of String))
+        WhenShown(Of Form)(Sub(f)
+                               said.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                               f.Controls.OfType(Of Button).First(Function(b) b.Text = button).PerformClick()
+                           End Sub, "MessageBoxForm")
+    End Sub
+
+    ''' <summary>Answers the next open or save dialog (Mono's own form) with fileName.</summary>
+    Friend Sub AnswerFileDialog(ByVal fileName As String)
+        WhenShown(Of Form)(Sub(f)
+                               f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                               f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                           End Sub, "DialogForm")
     End Sub
 End Module
