@@ -49,7 +49,7 @@ Public Class StartTests
         Assert.True(Not IO.File.Exists(values) OrElse Not IO.File.ReadAllText(values).Contains("LicenseAccept"))
     End Sub
 
-    Private Shared Function XDoTool(ByVal arguments As String) As String
+    Friend Shared Function XDoTool(ByVal arguments As String) As String
         Dim tool As New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using p As Process = Process.Start(tool)
             Dim output As String = p.StandardOutput.ReadToEnd()

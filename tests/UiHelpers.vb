@@ -61,18 +61,20 @@ Module UiHelpers
                            End Sub, "MessageBoxForm")
     End Sub
 
-    ''' <summary>Answers the next message box with the button captioned button; adds its text to said.</summary>
-    Friend Sub AnswerMessageWith(ByVal button As String, ByVal said As List(Of String))
+    ''' <summary>Answers the next message boxes with these buttons, one box each; adds what each said to said.</summary>
+    Friend Sub AnswerMessages(ByVal said As List(Of String), ByVal ParamArray buttons() As String)
         WhenShown(Of Form)(Sub(f)
                                said.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                               f.Controls.OfType(Of Button).First(Function(b) b.Text = button).PerformClick()
+                               If buttons.Length > 1 Then AnswerMessages(said, buttons.Skip(1).ToArray())
+                               f.Controls.OfType(Of Button).First(Function(b) b.Text = buttons(0)).PerformClick()
                            End Sub, "MessageBoxForm")
     End Sub
 
-    ''' <summary>Answers the next open or save dialog (Mono's own form) with fileName.</summary>
-    Friend Sub AnswerFileDialog(ByVal fileName As String)
+    ''' <summary>Answers the next open or save dialogs (Mono's own form) with these file names, one dialog each.</summary>
+    Friend Sub AnswerFileDialog(ByVal ParamArray fileNames() As String)
         WhenShown(Of Form)(Sub(f)
-                               f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                               If fileNames.Length > 1 Then AnswerFileDialog(fileNames.Skip(1).ToArray())
+                               f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileNames(0)
                                f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
                            End Sub, "DialogForm")
     End Sub
