@@ -296,10 +296,11 @@ Partial Public Class MainForm
         ' only raise it, never lower it, and it is shown as 95 after the ×100 scaling below.
         Ranges(3, 0) = 0.95 'Safety
 
-        ' The stage rows start wide open. Each loaded unit's stage limits can only narrow them.
+        ' The stage rows start from unit 1's stages and are wide open past them. Each loaded unit's
+        ' stage limits can only narrow them.
         For Stage = 4 To 9
-            Ranges(Stage, 0) = -999999
-            Ranges(Stage, 1) = 999999
+            Ranges(Stage, 0) = If(Stage - 3 <= FirstKernel.NumberOfStages, FirstKernel.RangeInfo(Stage - 3, 11), -999999)
+            Ranges(Stage, 1) = If(Stage - 3 <= FirstKernel.NumberOfStages, FirstKernel.RangeInfo(Stage - 3, 12), 999999)
         Next Stage
         ' Units that fail to load are skipped. Every loaded unit narrows the shared range: a lower
         ' bound only rises and an upper bound only falls. For example, unit limits of 10-80 and
