@@ -48,13 +48,4 @@ Public Class StartTests
         Dim values As String = IO.Path.Combine(home, ".mono/registry/CurrentUser/software/norletec ercm evaluator/values.xml")
         Assert.True(Not IO.File.Exists(values) OrElse Not IO.File.ReadAllText(values).Contains("LicenseAccept"))
     End Sub
-
-    Private Shared Function XDoTool(ByVal arguments As String) As String
-        Dim tool As New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Using p As Process = Process.Start(tool)
-            Dim output As String = p.StandardOutput.ReadToEnd()
-            p.WaitForExit()
-            Return output
-        End Using
-    End Function
 End Class

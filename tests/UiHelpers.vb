@@ -1,5 +1,7 @@
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs test bodies on one STA thread and answers modal dialogs the way a user would.
 ''' </summary>
@@ -57,4 +59,13 @@ Module UiHelpers
                                f.Close()
                            End Sub, "MessageBoxForm")
     End Sub
+
+    Friend Function XDoTool(ByVal arguments As String) As String
+        Dim tool As New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(tool)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
 End Module
