@@ -136,7 +136,7 @@ Public Class FileTests
         Using program As Process = Process.Start(start)
             For tries As Integer = 1 To 150
                 Threading.Thread.Sleep(200)
-                ShowsAtStart = StartTests.XDoTool("search --onlyvisible --name """ & title & """").Trim() <> ""
+                ShowsAtStart = XDoTool("search --onlyvisible --name """ & title & """").Trim() <> ""
                 If ShowsAtStart Then Exit For
             Next
             program.Kill()

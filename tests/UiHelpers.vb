@@ -78,4 +78,18 @@ Module UiHelpers
                                f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
                            End Sub, "DialogForm")
     End Sub
+
+    ''' <summary>The X window of the licence form of a separately started program, or Nothing.</summary>
+    Friend Function LicenceWindow() As String
+        Return XDoTool("search --onlyvisible --name ""^Licence Agreement$""").Split(ControlChars.Lf).FirstOrDefault(Function(w) w <> "" AndAlso XDoTool("getwindowname " & w).Trim() = "Licence Agreement")
+    End Function
+
+    Friend Function XDoTool(ByVal arguments As String) As String
+        Dim tool As New ProcessStartInfo("xdotool", arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        Using p As Process = Process.Start(tool)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            Return output
+        End Using
+    End Function
 End Module
