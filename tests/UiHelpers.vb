@@ -1,5 +1,8 @@
 Imports System.Threading
 
+' The tests share one registry, one set of program state and one display: they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs test bodies on one STA thread and answers modal dialogs the way a user would.
 ''' </summary>
