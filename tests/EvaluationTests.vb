@@ -250,7 +250,7 @@ Public Class EvaluationTests
                Assert.Contains(said, Function(s) s.EndsWith("Would you like to use the Common Atmospheric Pressure (Yes) for this model?"))
                Assert.True(main.lblBaseConditions.Visible)
                Raise(main.lblBaseConditions, "OnClick", EventArgs.Empty)
-               Assert.Contains("Viewer file Base Pressure: 15.03 psiA", said.Last())
+               Assert.Contains("WARNING: Viewer file Pressure base condition does NOT match", said.Last())
            End Sub)
     End Sub
 

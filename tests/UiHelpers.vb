@@ -1,6 +1,6 @@
 Imports System.Threading
 
-' The tests share one registry key and the program's module state, so they run one at a time.
+' The tests share one registry, one set of program state and one display: they run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
