@@ -30,6 +30,7 @@ Public Class StartTests
         ' The program runs on its own (Reject ends the process) with a fresh home, hence a fresh registry.
         Dim home As String = IO.Path.Combine(IO.Path.GetTempPath(), "evaluator-home-" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(home)
+        PresetRegistry(home, "Language=en-US")
         Dim start As New ProcessStartInfo("mono", """" & GetType(MainForm).Assembly.Location & """") With {.UseShellExecute = False}
         start.EnvironmentVariables("HOME") = home
         Using program As Process = Process.Start(start)

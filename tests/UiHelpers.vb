@@ -1,5 +1,8 @@
 Imports System.Threading
 
+' Every test class drives the one program (its registry key, My.Forms): they must not run side by side.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs test bodies on one STA thread and answers modal dialogs the way a user would.
 ''' </summary>
@@ -21,11 +24,19 @@ Module UiHelpers
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
-    ''' <summary>Clears the program's registry key, then creates it as the start does.</summary>
-    Friend Sub FreshRegistry(Optional ByVal licenseAccepted As Boolean = True)
+    ''' <summary>Clears the program's registry key, then creates it as the start does (a language given: no question).</summary>
+    Friend Sub FreshRegistry(Optional ByVal licenseAccepted As Boolean = True, Optional ByVal language As String = "en-US")
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(KeyPath, False)
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey(KeyPath).SetValue("Language", language)
         Evaluator.My.MyApplication.PrepareStart()
         If licenseAccepted Then Microsoft.Win32.Registry.CurrentUser.OpenSubKey(KeyPath, True).SetValue("LicenseAccept", "1")
+    End Sub
+
+    ''' <summary>Gives a fresh home the program's registry values, each "name=value" (Mono keeps them in ~/.mono/registry).</summary>
+    Friend Sub PresetRegistry(ByVal home As String, ByVal ParamArray values As String())
+        Dim folder As String = IO.Path.Combine(home, ".mono/registry/CurrentUser/software/norletec ercm evaluator")
+        IO.Directory.CreateDirectory(folder)
+        IO.File.WriteAllText(IO.Path.Combine(folder, "values.xml"), "<values>" & String.Concat(values.Select(Function(v) String.Format("<value name=""{0}"" type=""string"">{1}</value>", v.Split("="c)))) & "</values>")
     End Sub
 
     Friend Function RegistryValue(ByVal name As String) As String
