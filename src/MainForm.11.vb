@@ -180,7 +180,7 @@ Partial Public Class MainForm
         Config.Selected(_rowCount + 1) = False
         Grid1.Item(4, _rowCount).Value = False
         Dim Combo2 As DataGridViewComboBoxCell = Grid1.Item(5, _rowCount)
-        Combo2.Value = Combo2.Items.Item(0)
+        If Combo2.Items.Count > 0 Then Combo2.Value = Combo2.Items.Item(0)
         Grid1.Item(5, _rowCount).Style.BackColor = Color.LightGray
 
         ' -1 means no combo selection is stored for this model.
@@ -245,20 +245,20 @@ Partial Public Class MainForm
             Case 1
                 ' Column 1 unlocks column 2, and column 4 unlocks column 5. Gray with read-only
                 ' marks a locked cell.
-                If Grid1.Item(1, _rowCount).Value = False Then
-                    Grid1.Item(2, _rowCount).Style.BackColor = Color.LightGray
-                    Grid1.Item(2, _rowCount).ReadOnly = True
+                If Grid1.Item(1, e.RowIndex).Value = False Then
+                    Grid1.Item(2, e.RowIndex).Style.BackColor = Color.LightGray
+                    Grid1.Item(2, e.RowIndex).ReadOnly = True
                 Else
-                    Grid1.Item(2, _rowCount).Style.BackColor = Color.White
-                    Grid1.Item(2, _rowCount).ReadOnly = False
+                    Grid1.Item(2, e.RowIndex).Style.BackColor = Color.White
+                    Grid1.Item(2, e.RowIndex).ReadOnly = False
                 End If
             Case 4
-                If Grid1.Item(4, _rowCount).Value = False Then
-                    Grid1.Item(5, _rowCount).Style.BackColor = Color.LightGray
-                    Grid1.Item(5, _rowCount).ReadOnly = True
+                If Grid1.Item(4, e.RowIndex).Value = False Then
+                    Grid1.Item(5, e.RowIndex).Style.BackColor = Color.LightGray
+                    Grid1.Item(5, e.RowIndex).ReadOnly = True
                 Else
-                    Grid1.Item(5, _rowCount).Style.BackColor = Color.White
-                    Grid1.Item(5, _rowCount).ReadOnly = False
+                    Grid1.Item(5, e.RowIndex).Style.BackColor = Color.White
+                    Grid1.Item(5, e.RowIndex).ReadOnly = False
                 End If
         End Select
     End Sub

@@ -46,6 +46,9 @@ Partial Public Class MainForm
 		Dim i As Integer
 		For i = 0 To 49
 			Grid1.Rows(i).Cells(0).Value = "Model " & CStr(i + 1)
+			' Locked cell by cell, not by column, so that ticking column 1 or 4 can unlock one row.
+			Grid1.Rows(i).Cells(2).ReadOnly = True
+			Grid1.Rows(i).Cells(5).ReadOnly = True
 		Next
 		' The licence dialog and sample copy run only while LicenseAccept is not "1".
 		If CStr(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True).GetValue("LicenseAccept")) <> "1" Then
@@ -334,6 +337,11 @@ Partial Public Class MainForm
 	Private Sub CollapseGridOnCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles Grid1.ColumnHeaderMouseDoubleClick
 		Grid1.Height = _selectedIndex
 		cmdCollapseGrid.Visible = False
+	End Sub
+
+	Private Sub CollapseGridOnHeaderDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Grid1.MouseDoubleClick
+		' Mono never raises ColumnHeaderMouseDoubleClick: a double click on the header row collapses here.
+		If Grid1.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.ColumnHeader Then CollapseGridOnMouseClick(sender, e)
 	End Sub
 
 	Private Sub CollapseGridOnMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

@@ -81,7 +81,7 @@ Partial Public Class MainForm
                 If e.Modifiers = System.Windows.Forms.Keys.Alt Then 'Shift up the selected row
                     Dim strCurrLocationName As String = CType(Grid1.CurrentRow.Cells(0).Value, String)
                     Dim blnCurrLocation As Boolean = CType(Grid1.CurrentRow.Cells(1).Value, Boolean)
-                    Dim sngCurrLocationPressure As Single = CType(Grid1.CurrentRow.Cells(2).Value, Single)
+                    Dim sngCurrLocationPressure As Single = ParseSingle(CStr(Grid1.CurrentRow.Cells(2).Value))
                     Dim blnCurrLocationOp As Boolean = CType(Grid1.CurrentRow.Cells(3).Value, Boolean)
                     Dim blnCurrLocationLevel As Boolean = CType(Grid1.CurrentRow.Cells(4).Value, Boolean)
                     Dim strCurrLocationFittingType As String = CType(Grid1.CurrentRow.Cells(5).Value, String)
@@ -164,7 +164,7 @@ Partial Public Class MainForm
                 If e.Modifiers = System.Windows.Forms.Keys.Alt Then 'Shift down the selected row
                     Dim strCurrLocationName As String = CType(Grid1.CurrentRow.Cells(0).Value, String)
                     Dim blnCurrLocation As Boolean = CType(Grid1.CurrentRow.Cells(1).Value, Boolean)
-                    Dim sngCurrLocationPressure As Single = CType(Grid1.CurrentRow.Cells(2).Value, Single)
+                    Dim sngCurrLocationPressure As Single = ParseSingle(CStr(Grid1.CurrentRow.Cells(2).Value))
                     Dim blnCurrLocationOp As Boolean = CType(Grid1.CurrentRow.Cells(3).Value, Boolean)
                     Dim blnCurrLocationLevel As Boolean = CType(Grid1.CurrentRow.Cells(4).Value, Boolean)
                     Dim strCurrLocationFittingType As String = CType(Grid1.CurrentRow.Cells(5).Value, String)

@@ -387,7 +387,7 @@ Partial Public Class MainForm
                 ' The decimal separator comes from the current culture, and only its first
                 ' character is compared. In a culture that uses a comma, a typed period is
                 ' rejected.
-                Case "n"c, CChar(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+                Case CChar(System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
                     ' Load step cells accept digits only.
                     If Grid1.CurrentCell.ColumnIndex = 5 Then ' Load Step cell
                         e.KeyChar = ChrW(0)

@@ -493,7 +493,6 @@ Partial Class MainForm
         Me.Col2.DefaultCellStyle = DataGridViewCellStyle4
         resources.ApplyResources(Me.Col2, "Col2")
         Me.Col2.Name = "Col2"
-        Me.Col2.ReadOnly = True
         Me.Col2.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.NotSortable
         '
         'Col3
@@ -516,7 +515,6 @@ Partial Class MainForm
         Me.Col5.DefaultCellStyle = DataGridViewCellStyle5
         resources.ApplyResources(Me.Col5, "Col5")
         Me.Col5.Name = "Col5"
-        Me.Col5.ReadOnly = True
         Me.Col5.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         '
         'Col6
