@@ -214,6 +214,7 @@ Public Class RemainingJobsTests
         Next
         Assert.Contains("de-DE", values)
         Assert.Contains("""LicenseAccept""" & vbLf & "type=""string""/>", values)
+        IO.Directory.Delete(home, True)
     End Sub
 
     <Fact>
@@ -269,6 +270,7 @@ Public Class RemainingJobsTests
             Dim n As Integer = said.Count
             Raise(main.lblBaseConditions, "OnClick", EventArgs.Empty)
             Assert.Equal(String.Concat(said.Take(n).Where(Function(m) m.StartsWith("WARNING: Viewer file Pressure base"))), said(n))
+            IO.File.Delete(rvf)
         End Sub)
     End Sub
 
