@@ -270,7 +270,7 @@ Public Class EvaluationTests
     <Fact>
     Public Sub FirstRunCopiesTheSamplesAndTheSampleEvaluates()
         Dim home As String = IO.Path.GetTempPath() & Guid.NewGuid().ToString("N"), demo As String = home & "/NORLETEC Demo Files/eRCM Evaluator"
-        IO.Directory.CreateDirectory(home)
+        PresetRegistry(home, "Language=en-US")
         Dim run As New ProcessStartInfo("mono", """" & GetType(MainForm).Assembly.Location & """") With {.UseShellExecute = False}
         run.EnvironmentVariables("HOME") = home
         Using program As Process = Process.Start(run)

@@ -129,8 +129,7 @@ Public Class FileTests
     ' Starts the program on its own (licence accepted) with one argument; tells whether a window titled title shows.
     Private Function ShowsAtStart(argument As String, title As String) As Boolean
         Dim home As String = Path.Combine(Folder, Guid.NewGuid().ToString("N"))
-        Write(Directory.CreateDirectory(home & "/.mono/registry/CurrentUser/software/norletec ercm evaluator").FullName & "/values.xml",
-              "<values><value name=""LicenseAccept"" type=""string"">1</value></values>")
+        PresetRegistry(home, "Language=en-US", "LicenseAccept=1")
         Dim start As New ProcessStartInfo("mono", """" & GetType(MainForm).Assembly.Location & """ """ & argument & """") With {.UseShellExecute = False}
         start.EnvironmentVariables("HOME") = home
         Using program As Process = Process.Start(start)
