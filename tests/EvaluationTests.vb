@@ -17,10 +17,6 @@ Public Class EvaluationTests
         Return path
     End Function
 
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal args As EventArgs)
-        target.GetType().GetMethod(method, Hidden, Nothing, {args.GetType()}, Nothing).Invoke(target, {args})
-    End Sub
-
     Private Shared Function Res(ByVal name As String) As String
         Return Helpers._resources.GetString(name)
     End Function
@@ -32,7 +28,7 @@ Public Class EvaluationTests
                      Dim boxes As New Timer With {.Interval = 100, .Enabled = True}
                      AddHandler boxes.Tick, Sub()
                                                 For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(b) b.Visible AndAlso b.GetType().Name = "MessageBoxForm").ToList()
-                                                    said.Add(CStr(f.GetType().GetField("msgbox_text", Hidden).GetValue(f)).Trim())
+                                                    said.Add(MessageText(f).Trim())
                                                     f.Close()
                                                 Next
                                             End Sub

@@ -21,10 +21,6 @@ Public Class RemainingJobsTests
         End Sub)
     End Sub
 
-    Private Shared Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
-    End Sub
-
     ' A left click on a cell as the grid gets it from the mouse.
     Private Shared Sub Click(ByVal g As DataGridView, ByVal column As Integer, ByVal row As Integer)
         Dim r As Drawing.Rectangle = g.GetCellDisplayRectangle(column, row, False)
@@ -51,7 +47,7 @@ Public Class RemainingJobsTests
     ' Answers the next message box (each one, if again) with the button named or its first; keeps what it said.
     Private Shared Sub Answer(ByVal button As String, ByVal said As List(Of String), Optional ByVal again As Boolean = False)
         WhenShown(Of Form)(Sub(f)
-            said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+            said.Add(MessageText(f))
             If again Then Answer(button, said, True)
             f.Controls.OfType(Of Button)().First(Function(b) button Is Nothing OrElse b.Text.Replace("&", "") = button).PerformClick()
         End Sub, "MessageBoxForm")
@@ -151,23 +147,17 @@ Public Class RemainingJobsTests
         End Sub)
     End Sub
 
-    Private Shared Function XDo(ByVal args As String) As String
-        Using p As Process = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-            Return p.StandardOutput.ReadToEnd()
-        End Using
-    End Function
-
     ' Clicks at (x, y) in the newest visible window named name, or on a message box's button x from its middle.
     Private Shared Sub Tap(ByVal name As String, Optional ByVal x As Integer = 0, Optional ByVal y As Integer = -1)
         For i As Integer = 1 To 60
-            Dim w As String = XDo("search --onlyvisible --name ""^" & name & "$""").Split(ChrW(10)).Where(Function(q) q <> "").OrderBy(Function(q) CLng(q)).LastOrDefault()
+            Dim w As String = XDoTool("search --onlyvisible --name ""^" & name & "$""").Split(ChrW(10)).Where(Function(q) q <> "").OrderBy(Function(q) CLng(q)).LastOrDefault()
             If w IsNot Nothing Then
-                Dim size() As String = XDo("getwindowgeometry --shell " & w).Split(ChrW(10))
+                Dim size() As String = XDoTool("getwindowgeometry --shell " & w).Split(ChrW(10))
                 If y < 0 Then
                     x += CInt(size(3).Substring(6)) \ 2
                     y = CInt(size(4).Substring(7)) - 22
                 End If
-                XDo("windowmove " & w & " 0 0 mousemove --window " & w & " " & x & " " & y & " click 1") ' the screen may be small
+                XDoTool("windowmove " & w & " 0 0 mousemove --window " & w & " " & x & " " & y & " click 1") ' the screen may be small
                 Threading.Thread.Sleep(300)
                 Return
             End If

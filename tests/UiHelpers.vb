@@ -61,10 +61,15 @@ Module UiHelpers
         timer.Start()
     End Sub
 
+    ''' <summary>What a message box (Mono's MessageBoxForm) says.</summary>
+    Friend Function MessageText(ByVal box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+    End Function
+
     ''' <summary>Closes the next message box that opens and returns what it said (through the list).</summary>
     Friend Sub AnswerMessage(ByVal said As List(Of String))
         WhenShown(Of Form)(Sub(f)
-                               said.Add(String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)) & " " & f.Text)
+                               said.Add(MessageText(f))
                                f.Close()
                            End Sub, "MessageBoxForm")
     End Sub
@@ -72,7 +77,7 @@ Module UiHelpers
     ''' <summary>Answers the next message boxes with these buttons, one box each; adds what each said to said.</summary>
     Friend Sub AnswerMessages(ByVal said As List(Of String), ByVal ParamArray buttons() As String)
         WhenShown(Of Form)(Sub(f)
-                               said.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                               said.Add(MessageText(f))
                                If buttons.Length > 1 Then AnswerMessages(said, buttons.Skip(1).ToArray())
                                f.Controls.OfType(Of Button).First(Function(b) b.Text = buttons(0)).PerformClick()
                            End Sub, "MessageBoxForm")
@@ -85,6 +90,11 @@ Module UiHelpers
                                f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileNames(0)
                                f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
                            End Sub, "DialogForm")
+    End Sub
+
+    ''' <summary>Calls target's On… method (Protected, as the control calls it) with e.</summary>
+    Friend Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
     End Sub
 
     ''' <summary>The X window of the licence form of a separately started program, or Nothing.</summary>
