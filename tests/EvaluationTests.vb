@@ -260,6 +260,8 @@ Public Class EvaluationTests
                                        End Sub)
                main.mnuAbout.PerformClick()
                Assert.StartsWith("Kernel Version: Stand-in kernel", shown)
+               ' In the program My.Application.Info (the copyright line's source) reads Evaluator.exe; here it would read the test runner.
+               Assert.Equal("©2001-2014 Contoso Ltd.", New ApplicationServices.AssemblyInfo(GetType(AboutForm).Assembly).Copyright)
            End Sub)
     End Sub
 
