@@ -214,6 +214,7 @@ Public Class RemainingJobsTests
             Answer("OK", said)
             main.mnuContents.PerformClick()
             Assert.StartsWith("Unable to open the software manual.", said.Single())
+            Assert.True(IO.File.Exists(New ApplicationServices.AssemblyInfo(GetType(MainForm).Assembly).DirectoryPath & "/eRCM Evaluator Manual.pdf"))
         End Sub)
     End Sub
 
