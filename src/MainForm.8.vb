@@ -290,6 +290,7 @@ Partial Public Class MainForm
             End Using
         Catch ex As Exception
             MsgBox("An error has occured. Contact NORLETEC for help", MsgBoxStyle.OkOnly, "eRCM Evaluator")
+            Exit Sub
         End Try
 
         _dataChanged = False

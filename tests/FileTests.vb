@@ -107,6 +107,12 @@ Public Class FileTests
             GC.WaitForPendingFinalizers()
             main.mnuRecent1.PerformClick()
             Assert.Equal(3, main.ComboBox1.SelectedIndex)
+            File.SetAttributes(saved, FileAttributes.Normal)
+            main.Grid1.Rows.RemoveAt(49) ' the save's write now fails: the edits stay unsaved
+            main.ComboBox1.SelectedIndex = 1
+            Assert.StartsWith("An error has occured", Said(main.mnuSaveFile, "OK").Single())
+            Assert.True(CBool(GetType(MainForm).GetField("_dataChanged", Hidden).GetValue(main)))
+            GetType(MainForm).GetField("_dataChanged", Hidden).SetValue(main, False)
             main.Close()
         End Sub)
     End Sub
