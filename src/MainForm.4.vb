@@ -310,13 +310,13 @@ Partial Public Class MainForm
                         If Not chkUseMaxPressDiff.Checked Then
                             dischargePressure = RandomBetween(Max(suctionPressure, .Offset.X), .Offset.Y)     'Highest of Ps and lowest Pd (user-defined)
                         Else
-                            ' Pd is drawn between Max(Ps, Offset.X) and Ps + Scale. With Ps
-                            ' 100, Offset.X 150 and Scale 200, the range is 150 to 300. If
-                            ' Ps + Scale falls below the lower bound, the range collapses to that
-                            ' bound: Ps 100, Offset.X 350 and Scale 200 give 350.
+                            ' Pd is drawn between Max(Ps, Offset.X) and the lower of Ps + Scale and
+                            ' Offset.Y. With Ps 100, Offset.X 150, Offset.Y 1000 and Scale 200, the
+                            ' range is 150 to 300. If that upper end falls below the lower bound, the
+                            ' range collapses to that bound: Ps 100, Offset.X 350 and Scale 200 give 350.
                             dischargePressure = Max(suctionPressure, .Offset.X)     'Highest of Ps and lowest Pd (user-defined)
                             minDischarge = suctionPressure + .Scale
-                            dischargePressure = RandomBetween(dischargePressure, Max(minDischarge, dischargePressure))
+                            dischargePressure = RandomBetween(dischargePressure, Max(Min(minDischarge, .Offset.Y), dischargePressure))
                         End If
 
                         ' The random Ps/Pd draws above still happen in file mode. The later stage

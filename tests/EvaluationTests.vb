@@ -216,6 +216,10 @@ Public Class EvaluationTests
                IO.File.WriteAllLines(points, {"30" & vbTab & "500"})
                main.cmdEvaluate.PerformClick()
                Assert.Equal({"No points were valid in text file!", "No valid points."}, {said.Last(), main.txtReport.Text})
+               main.chkUseTextFilePoints.Checked = False
+               main.UnitConvert22.ReturnValue = 5000 ' the ranges' highest Pd still bounds the draw: every point runs
+               main.cmdEvaluate.PerformClick()
+               Assert.Equal(2, Text.RegularExpressions.Regex.Matches(main.txtReport.Text, " 100: ").Count)
            End Sub)
     End Sub
 
