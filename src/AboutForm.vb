@@ -23,7 +23,7 @@ Partial Public Class AboutForm
     End Sub
 
     Private Sub pbxNORLETEC_logo_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
-    Handles PictureBox1.MouseClick, lblCopyright.MouseClick, lblVersion.MouseClick, lblPublishDate.MouseClick, MyBase.MouseClick
+    Handles PictureBox1.MouseClick, lblCopyright.MouseClick, lblVersion.MouseClick, lblPublishDate.MouseClick, lblKernelVers.MouseClick, MyBase.MouseClick
         Me.Close()
     End Sub
 

@@ -24,14 +24,14 @@ Public Class AssemblyLoader
                 Throw New Exception(ResourceName & " is not found in Embedded Resources.")
             End If
 
-            AssembliesBytes = New Byte(CInt(ManifestResourceStream.Length)) {}
+            AssembliesBytes = New Byte(CInt(ManifestResourceStream.Length) - 1) {}
             ManifestResourceStream.Read(AssembliesBytes, 0, CInt(ManifestResourceStream.Length))
 
             ' Any load failure is swallowed here and handled by the temp-file path below.
             Try
                 TempAssembly = Assembly.Load(AssembliesBytes)
-                ' Add throws if an assembly with the same full name was already recorded.
-                AssembliesDictionary.Add(TempAssembly.FullName, TempAssembly)
+                ' A repeated load replaces the assembly recorded under the same full name.
+                AssembliesDictionary(TempAssembly.FullName) = TempAssembly
                 Return
             Catch ex As Exception
             End Try

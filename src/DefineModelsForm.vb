@@ -128,7 +128,7 @@ Public Class DefineModelsForm
         'Loop through each file in array
         For j = MyFiles.GetLowerBound(0) To MyFiles.GetUpperBound(0)
             'check extension of file
-            If System.IO.Path.GetExtension(MyFiles(j)) = ".rvf" Then
+            If LCase(System.IO.Path.GetExtension(MyFiles(j))) = ".rvf" Then
                 'Find the next open spot in the grid
                 For i = FirstOpenRow To Grid1.RowCount - 1
                     If Grid1.Item(3, i).Value = "" Or Grid1.Item(3, i).Value = Nothing Then
@@ -193,16 +193,17 @@ Public Class DefineModelsForm
                     Else
                         For rowItems As Integer = 0 To valueCount
                             line = values(rowItems)
-                            ' Read-only cells are not written and do not move the paste column.
+                            ' Read-only cells are not written; their value is skipped and the paste
+                            ' moves on to the next column.
                             If Not Grid1(k, j).ReadOnly Then
                                 If Grid1(k, j).GetType.Name <> "DataGridViewComboBoxCell" Then
                                     'Don't overwrite combobox cells, for now.
                                     Grid1(k, j).Value = line
-                                    k += 1
-                                    If k > Grid1.ColumnCount - 1 Then
-                                        Exit For
-                                    End If
                                 End If
+                            End If
+                            k += 1
+                            If k > Grid1.ColumnCount - 1 Then
+                                Exit For
                             End If
                         Next
                         'if we've gone through all the pasted values, and we end up at a column that's not visible or the last column, get ready for the next row

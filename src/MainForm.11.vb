@@ -58,8 +58,10 @@ Partial Public Class MainForm
         ' PrintPage call starts where this page ended. For example, a 5000-character report with
         ' 3200 fitting leaves 1800 for page two. Printing empties the text, so BuildReport must
         ' run again before each print.
-        e.Graphics.MeasureString(_currentFilePath, New Font("Courier New", 10), e.MarginBounds.Size, StringFormat.GenericTypographic, numChars, numLines)
-        e.Graphics.DrawString(_currentFilePath, New Font("Courier New", 10), Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
+        Using reportFont As New Font("Courier New", 10)
+            e.Graphics.MeasureString(_currentFilePath, reportFont, e.MarginBounds.Size, StringFormat.GenericTypographic, numChars, numLines)
+            e.Graphics.DrawString(_currentFilePath, reportFont, Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
+        End Using
         _currentFilePath = _currentFilePath.Substring(numChars)
         ' Pages keep coming until the text is used up. Text that is empty from the start still
         ' prints one blank page, which is why PrintReport checks for text first.

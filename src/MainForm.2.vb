@@ -157,13 +157,13 @@ Partial Public Class MainForm
 			shortened = fullPath
 			ShortenPath = shortened
 		Else
-			shortened = ""
+			shortened = fullPath
 			parts = Split(fullPath, Path.DirectorySeparatorChar)
 			' Middle folders become "..." one at a time, from left to right, until the path fits.
 			' The first part (the drive) and the last part (the file name) are kept. Example:
 			' "C:\Users\Projects\Documents\file.txt" (36 chars) with maxLength 30 becomes
 			' "C:\...\...\Documents\file.txt" (29). If the path has fewer than three parts, the
-			' loop never runs and "" is returned.
+			' loop never runs and the path is returned whole.
 			For i = 1 To UBound(parts) - 1
 				parts(i) = "..."
 				shortened = Join(parts, Path.DirectorySeparatorChar)
@@ -325,6 +325,7 @@ Partial Public Class MainForm
 	Private Sub ShowAbout(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbout.Click
 		Dim c As New AboutForm
 		c.ShowDialog()
+		c.Dispose()
 	End Sub
 
 	Private Sub RestoreGridHeight(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.Leave

@@ -380,6 +380,7 @@ Partial Public Class MainForm
                 End If
             Next
         End If
+        regKey.Close()
     End Sub
 
     ''' <summary>

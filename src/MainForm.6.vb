@@ -144,6 +144,7 @@ Partial Public Class MainForm
                 End If
             Next
         End If
+        DateKey.Close()
     End Sub
 
     Private Sub OpenInExplorer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPlaces1.Click, mnuPlaces2.Click, mnuPlaces3.Click, mnuPlaces4.Click, mnuPlaces5.Click, mnuPlaces6.Click, mnuPlaces7.Click, mnuPlaces8.Click, mnuPlaces9.Click
@@ -195,6 +196,7 @@ Partial Public Class MainForm
         _isDirty = True
         Dim DateKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
         DateKey.SetValue("Language", "")
+        DateKey.Close()
         Application.Restart()
     End Sub
 
