@@ -19,14 +19,13 @@ Public Class DefineModelsForm
     Private Sub ContinueBtn_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdContinue.Click
         SaveGridToConfig()
         With Helpers.Config
-            ' Width, Height and Depth hold atmospheric pressure, base pressure and base
-            ' temperature in their returned units.
-            .Width = UnitConvertAtmPress.ReturnValue
-            .Height = UnitConvertBasePress.ReturnValue
-            .Depth = UnitConvertBaseTemp.ReturnValue
+            ' The pressures and the temperature are kept in their returned units.
+            .AtmPressure = UnitConvertAtmPress.ReturnValue
+            .BasePressure = UnitConvertBasePress.ReturnValue
+            .BaseTemperature = UnitConvertBaseTemp.ReturnValue
             ' One unit label serves both pressures; BasePressureChanged keeps the two pressure
             ' controls on the same unit.
-            .Label = UnitConvertAtmPress.DisplayUnit
+            .PressureUnit = UnitConvertAtmPress.DisplayUnit
         End With
         Me.Close()
     End Sub
@@ -36,33 +35,32 @@ Public Class DefineModelsForm
         ' The fifty rows must exist before LoadGridFromConfig writes to them.
         Call InitializeGrid()
         'add a special mode column to the grid
-        If Helpers.Config.IsValid Then
+        If Helpers.Config.SpecialMode Then
             Grid1.Columns(4).Visible = True
             lblSpecialMode.Visible = True
         End If
         Call LoadGridFromConfig()
         With Helpers.Config
             'Pressures
-            UnitConvertAtmPress.DisplayUnit = .Label
-            UnitConvertAtmPress.ReturnValue = .Width
-            UnitConvertBasePress.DisplayUnit = .Label
-            UnitConvertBasePress.ReturnValue = .Height
+            UnitConvertAtmPress.DisplayUnit = .PressureUnit
+            UnitConvertAtmPress.ReturnValue = .AtmPressure
+            UnitConvertBasePress.DisplayUnit = .PressureUnit
+            UnitConvertBasePress.ReturnValue = .BasePressure
             'Temperatures
-            UnitConvertBaseTemp.DisplayUnit = New String(.Buffers(1).Data)
-            UnitConvertBaseTemp.ReturnValue = .Depth
+            UnitConvertBaseTemp.DisplayUnit = New String(.StageTemperatureUnits(1).Data)
+            UnitConvertBaseTemp.ReturnValue = .BaseTemperature
         End With
     End Sub
     Private Sub LoadGridFromConfig()
         Dim ii As Integer
-        ' Config tokens are numbered 1 to 50 while grid rows start at 0, so token ii fills row ii
+        ' Config models are numbered 1 to 50 while grid rows start at 0, so model ii fills row ii
         ' - 1.
         For ii = 1 To 50
-            With Helpers.Config.Tokens(ii)
-                ' Delimiters holds the file path and Quotes the secondary file, as character
-                ' arrays shown as strings.
-                Grid1(3, ii - 1).Value = New String(.Delimiters)
-                Grid1(4, ii - 1).Value = New String(.Quotes)
-                Grid1(1, ii - 1).Value = .Value
+            With Helpers.Config.Models(ii)
+                ' The viewer files are character arrays shown as strings.
+                Grid1(3, ii - 1).Value = New String(.ViewerFile)
+                Grid1(4, ii - 1).Value = New String(.SecondaryViewerFile)
+                Grid1(1, ii - 1).Value = .Name
             End With
         Next
     End Sub
@@ -97,11 +95,11 @@ Public Class DefineModelsForm
     Private Sub SaveGridToConfig()
         Dim ii As Integer
         For ii = 1 To 50
-            With Helpers.Config.Tokens(ii)
-                ' Each cell's string is turned back into a character array for the token.
-                .Delimiters = CType(Grid1(3, ii - 1).Value, Char())
-                .Quotes = CType(Grid1(4, ii - 1).Value, Char())
-                .Value = CType(Grid1(1, ii - 1).Value, String)
+            With Helpers.Config.Models(ii)
+                ' Each cell's string is turned back into a character array for the model.
+                .ViewerFile = CType(Grid1(3, ii - 1).Value, Char())
+                .SecondaryViewerFile = CType(Grid1(4, ii - 1).Value, Char())
+                .Name = CType(Grid1(1, ii - 1).Value, String)
             End With
         Next
     End Sub
@@ -237,12 +235,12 @@ Public Class DefineModelsForm
     Private Sub optSpecial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSpecialMode.Click
         If Grid1.Columns(4).Visible Then
             Grid1.Columns(4).Visible = False
-            ' IsValid is the saved special-mode flag, so it is toggled together with the column.
-            Helpers.Config.IsValid = False
+            ' The saved special-mode flag is toggled together with the column.
+            Helpers.Config.SpecialMode = False
             lblSpecialMode.Visible = False
         Else
             Grid1.Columns(4).Visible = True
-            Helpers.Config.IsValid = True
+            Helpers.Config.SpecialMode = True
             lblSpecialMode.Visible = True
         End If
     End Sub

@@ -4,10 +4,10 @@ Module Helpers
     DefaultLimit As Long = 50
 
     ''' <summary>
-    ''' Configuration2 is a structure, so assigning Config copies its scalar fields while its arrays
+    ''' Configuration is a structure, so assigning Config copies its scalar fields while its arrays
     ''' remain shared references.
     ''' </summary>
-    Public Config As Configuration2
+    Public Config As Configuration
 
     Public _selectedIndex As Integer
     ''' <summary>
@@ -28,48 +28,48 @@ Module Helpers
     Public _atmPressure As Single
 
     Public Structure FloatPair
-        Dim X As Single
-        Dim Y As Single
+        Dim Minimum As Single
+        Dim Maximum As Single
 
     End Structure
     Structure CharBuffer
         Dim Data() As Char
     End Structure
-    Structure TextToken
-        Dim Delimiters() As Char
-        Dim Quotes() As Char
-        Dim Value As String
+    Structure Model
+        Dim ViewerFile() As Char
+        Dim SecondaryViewerFile() As Char
+        Dim Name As String
     End Structure
 
-    Public Structure Configuration2
-        Dim Tokens() As TextToken
-        Dim Origin As FloatPair
-        Dim Offset As FloatPair
-        Dim Separators() As Char
-        Dim Terminators() As Char
-        Dim MinBounds As FloatPair
-        Dim MaxBounds As FloatPair
-        Dim Points As FloatPair()
-        Dim Buffers As CharBuffer()
-        Dim Scale As Single
-        Dim Prefix() As Char
-        Dim Anchor As FloatPair
-        Dim Suffix() As Char
-        Dim Revision As Integer
-        Dim Width As Single
-        Dim Height As Single
-        Dim Depth As Single
-        Dim Label As String
-        Dim Values() As Double
-        Dim Indexes() As Integer
-        Dim Flags() As Boolean
-        Dim Threshold As Single
-        Dim Enabled() As Boolean
-        Dim Counts() As Integer
-        Dim Selected() As Boolean
-        Dim Weights() As Single
-        Dim Codes() As Char
-        Dim IsValid As Boolean
+    Public Structure Configuration
+        Dim Models() As Model
+        Dim SuctionPressure As FloatPair
+        Dim DischargePressure As FloatPair
+        Dim SuctionPressureUnit() As Char
+        Dim DischargePressureUnit() As Char
+        Dim Speed As FloatPair
+        Dim Torque As FloatPair
+        Dim StageTemperatures As FloatPair()
+        Dim StageTemperatureUnits As CharBuffer()
+        Dim MaxPressureDifference As Single
+        Dim PressureDifferenceUnit() As Char
+        Dim AmbientTemperature As FloatPair
+        Dim AmbientTemperatureUnit() As Char
+        Dim PointCountIndex As Integer
+        Dim AtmPressure As Single
+        Dim BasePressure As Single
+        Dim BaseTemperature As Single
+        Dim PressureUnit As String
+        Dim TotalFlow() As Double
+        Dim CoveredPoints() As Integer
+        Dim ModelEvaluated() As Boolean
+        Dim RandomSeed As Single
+        Dim StepDownSuction() As Boolean
+        Dim FixedLoadStep() As Integer
+        Dim IgnoreSafeSpeed() As Boolean
+        Dim LowestSuction() As Single
+        Dim FlowUnit() As Char
+        Dim SpecialMode As Boolean
     End Structure
 
     ''' <summary>

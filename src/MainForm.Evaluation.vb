@@ -106,12 +106,12 @@ Partial Public Class MainForm
 
             ' Minutes since midnight, from 0 up to 1440. For example, 13:30 gives 810. It seeds
             ' the random draws, so runs started in the same minute repeat the same points.
-            .Threshold = Now.Subtract(Today).TotalSeconds / 60 '//Store simple minutes current.
+            .RandomSeed = Now.Subtract(Today).TotalSeconds / 60 '//Store simple minutes current.
             'Update Progress Bar ASAP
             txtReport.Text = "Working..."
             txtReport.Refresh()
 
-            Randomize(.Threshold) '//set seed based on minutes every minute, different each minute;
+            Randomize(.RandomSeed) '//set seed based on minutes every minute, different each minute;
             Rnd(1)   '//get first random number
 
             CopyControlsToState()
@@ -129,16 +129,16 @@ Partial Public Class MainForm
                             lineText = sr.ReadLine
                             fields = lineText.Split(vbTab)
                             'Only include if Ps/Pd within possible range
-                            If ParseSingle(fields(0)) >= .Origin.X And
-                                ParseSingle(fields(0)) <= .Origin.Y AndAlso
-                                (ParseSingle(fields(1)) >= .Offset.X And
-                                ParseSingle(fields(1)) <= .Offset.Y) Then
+                            If ParseSingle(fields(0)) >= .SuctionPressure.Minimum And
+                                ParseSingle(fields(0)) <= .SuctionPressure.Maximum AndAlso
+                                (ParseSingle(fields(1)) >= .DischargePressure.Minimum And
+                                ParseSingle(fields(1)) <= .DischargePressure.Maximum) Then
 
                                 ' The difference test is strict, so a pair whose difference equals
-                                ' .Scale exactly is dropped.
+                                ' .MaxPressureDifference exactly is dropped.
                                 If chkUseMaxPressDiff.Checked Then
                                     'Include only if Pd-Ps is within Max press diff
-                                    If Abs(ParseSingle(fields(1)) - ParseSingle(fields(0))) < .Scale Then
+                                    If Abs(ParseSingle(fields(1)) - ParseSingle(fields(0))) < .MaxPressureDifference Then
                                         suctionPoints.Add(ParseSingle(fields(0)))
                                         dischargePoints.Add(ParseSingle(fields(1)))
                                         pointCount += 1 '//Number of valid points
@@ -207,35 +207,35 @@ Partial Public Class MainForm
 
             'Iterate through every model
             For modelIndex = 1 To 50
-                .Flags(modelIndex) = LoadPrimaryViewerFile(modelIndex, False)
+                .ModelEvaluated(modelIndex) = LoadPrimaryViewerFile(modelIndex, False)
 
-                ' The second kernel takes part only when .IsValid is set and this model's file
+                ' The second kernel takes part only in special mode and this model's file
                 ' loaded.
-                If .IsValid And .Flags(modelIndex) Then
+                If .SpecialMode And .ModelEvaluated(modelIndex) Then
                     useSecondKernel = True
                 Else
                     useSecondKernel = False
                 End If
 
-                If .Weights(modelIndex) > 0 Then
-                    ' Floor for the Ps step-down. A positive per-model weight can lower it below
-                    ' Origin.X, but never below _scaleFactor. For example, weight 40,
-                    ' Origin.X 50 and _scaleFactor 30 give Max(Min(40, 50), 30) = 40.
-                    minSuction = Max(Min(.Weights(modelIndex), .Origin.X), _scaleFactor)
+                If .LowestSuction(modelIndex) > 0 Then
+                    ' Floor for the Ps step-down. A positive per-model lowest Ps can lower it below
+                    ' the range's lowest Ps, but never below _scaleFactor. For example, lowest Ps 40,
+                    ' range minimum 50 and _scaleFactor 30 give Max(Min(40, 50), 30) = 40.
+                    minSuction = Max(Min(.LowestSuction(modelIndex), .SuctionPressure.Minimum), _scaleFactor)
                 Else 'Use either user input (in _scaleFactor...)
-                    minSuction = Max(.Origin.X, _scaleFactor)
+                    minSuction = Max(.SuctionPressure.Minimum, _scaleFactor)
                 End If
 
                 Me.Cursor = Cursors.WaitCursor
 
                 'Check to see if DP exists for model
-                If .Flags(modelIndex) = True Then 'exists
+                If .ModelEvaluated(modelIndex) = True Then 'exists
                     evaluatedModels += 1
                     ' Rnd with a negative argument followed by Randomize with the same seed
                     ' restarts the same random sequence. Each model therefore begins from
                     ' identical draws within this run.
                     Rnd(-1)
-                    Randomize(.Threshold)
+                    Randomize(.RandomSeed)
 
                     For pointIndex = 1 To pointCount
                         runCounter += 1
@@ -251,15 +251,15 @@ Partial Public Class MainForm
                         End If
 
                         '1. Set Base conditions.
-                        FirstKernel.ACI_ChangeBaseConditions(.Height, .Depth + 459.67)
+                        FirstKernel.ACI_ChangeBaseConditions(.BasePressure, .BaseTemperature + 459.67)
                         ' Both kernels get the same base conditions. The +459.67 turns the °F
                         ' value into Rankine, so 60 °F becomes 519.67 °R.
                         If useSecondKernel Then
-                            SecondKernel.ACI_ChangeBaseConditions(.Height, .Depth + 459.67)
+                            SecondKernel.ACI_ChangeBaseConditions(.BasePressure, .BaseTemperature + 459.67)
                         End If
 
                         '1-2 Set RPM
-                        speed = Int(RandomBetween(.MinBounds.X, .MinBounds.Y) + 0.5)
+                        speed = Int(RandomBetween(.Speed.Minimum, .Speed.Maximum) + 0.5)
                         ' The drawn speed was rounded half up to a whole RPM, so 1199.5 becomes
                         ' 1200.
                         FirstKernel.ACI_ChangeSpeed(speed)
@@ -267,17 +267,17 @@ Partial Public Class MainForm
                             SecondKernel.ACI_ChangeSpeed(speed)
                         End If
                         '1-3 Set Ambient Temperature
-                        FirstKernel.ACI_ChangeAmbientTempF(RandomBetween(.Anchor.X, .Anchor.Y))
+                        FirstKernel.ACI_ChangeAmbientTempF(RandomBetween(.AmbientTemperature.Minimum, .AmbientTemperature.Maximum))
                         If useSecondKernel Then
                             ' The second kernel gets its own draw, so its ambient temperature can
                             ' differ from the first kernel's. Each point also uses one more random
                             ' value when the second kernel is active.
-                            SecondKernel.ACI_ChangeAmbientTempF(RandomBetween(.Anchor.X, .Anchor.Y))
+                            SecondKernel.ACI_ChangeAmbientTempF(RandomBetween(.AmbientTemperature.Minimum, .AmbientTemperature.Maximum))
                         End If
 
                         '1-b Set Engine Frame Torque
                         '    Frame Torque in kNm * (Km/Nm) = kNm / 100  (this gets BHP in HP)
-                        frameTorque = RandomBetween(.MaxBounds.X, .MaxBounds.Y)
+                        frameTorque = RandomBetween(.Torque.Minimum, .Torque.Maximum)
                         FirstKernel.ACI_SetFrameRatedTorque(frameTorque * 0.01)
                         If useSecondKernel Then
                             SecondKernel.ACI_SetFrameRatedTorque(frameTorque * 0.01)
@@ -298,7 +298,7 @@ Partial Public Class MainForm
                         End If
 
                         '2. Set stage 1 suction temp Ts1
-                        baseTs = RandomBetween(.Points(1).X, .Points(1).Y)
+                        baseTs = RandomBetween(.StageTemperatures(1).Minimum, .StageTemperatures(1).Maximum)
                         ' The same Ts1 is passed again on every operating-condition change in the
                         ' step-down loop below.
                         FirstKernel.ACI_SetStageDataBaseTs(1, baseTs)
@@ -306,17 +306,17 @@ Partial Public Class MainForm
                             SecondKernel.ACI_SetStageDataBaseTs(1, baseTs)
                         End If
                         '3. Set suction pressure
-                        suctionPressure = RandomBetween(.Origin.X, .Origin.Y)
+                        suctionPressure = RandomBetween(.SuctionPressure.Minimum, .SuctionPressure.Maximum)
                         If Not chkUseMaxPressDiff.Checked Then
-                            dischargePressure = RandomBetween(Max(suctionPressure, .Offset.X), .Offset.Y)     'Highest of Ps and lowest Pd (user-defined)
+                            dischargePressure = RandomBetween(Max(suctionPressure, .DischargePressure.Minimum), .DischargePressure.Maximum)     'Highest of Ps and lowest Pd (user-defined)
                         Else
-                            ' Pd is drawn between Max(Ps, Offset.X) and the lower of Ps + Scale and
-                            ' Offset.Y. With Ps 100, Offset.X 150, Offset.Y 1000 and Scale 200, the
-                            ' range is 150 to 300. If that upper end falls below the lower bound, the
-                            ' range collapses to that bound: Ps 100, Offset.X 350 and Scale 200 give 350.
-                            dischargePressure = Max(suctionPressure, .Offset.X)     'Highest of Ps and lowest Pd (user-defined)
-                            minDischarge = suctionPressure + .Scale
-                            dischargePressure = RandomBetween(dischargePressure, Max(Min(minDischarge, .Offset.Y), dischargePressure))
+                            ' Pd is drawn between Max(Ps, lowest Pd) and the lower of Ps + maximum
+                            ' difference and the highest Pd. With Ps 100, Pd 150 to 1000 and difference
+                            ' 200, the range is 150 to 300. If that upper end falls below the lower bound,
+                            ' the range collapses to that bound: Ps 100, lowest Pd 350 and difference 200 give 350.
+                            dischargePressure = Max(suctionPressure, .DischargePressure.Minimum)     'Highest of Ps and lowest Pd (user-defined)
+                            minDischarge = suctionPressure + .MaxPressureDifference
+                            dischargePressure = RandomBetween(dischargePressure, Max(Min(minDischarge, .DischargePressure.Maximum), dischargePressure))
                         End If
 
                         ' The random Ps/Pd draws above still happen in file mode. The later stage
@@ -332,7 +332,7 @@ Partial Public Class MainForm
                         '3a. Set 5 suction temperatures to act as base temperatures
                         For index = 2 To 6
                             'Set all array values for future use
-                            stageTemps(index) = RandomBetween(.Points(index).X, .Points(index).Y)
+                            stageTemps(index) = RandomBetween(.StageTemperatures(index).Minimum, .StageTemperatures(index).Maximum)
                             'Set equipment
                             If index <= FirstKernel.NumberOfStages Then
                                 ' Stages beyond the kernel's count are skipped, but their
@@ -355,11 +355,11 @@ Partial Public Class MainForm
 
                         '3b. Move suction pressure sequentially down from the chosen value
                         'For testing points function, don't iterate down in Ps...
-                        If .Enabled(modelIndex) Then
-                            ' The step is 1/50 of the distance to Origin.X, at least 1. Ps
-                            ' 300 and Origin.X 50 give a step of 5. The huge step used
+                        If .StepDownSuction(modelIndex) Then
+                            ' The step is 1/50 of the distance to the lowest Ps, at least 1. Ps
+                            ' 300 and lowest Ps 50 give a step of 5. The huge step used
                             ' otherwise makes the loop run only once, at the chosen Ps.
-                            stepSize = Max((suctionPressure - .Origin.X) / 50, 1)
+                            stepSize = Max((suctionPressure - .SuctionPressure.Minimum) / 50, 1)
                         Else
                             stepSize = 100000000
                         End If
@@ -399,8 +399,8 @@ Partial Public Class MainForm
                             End If
 
                             'Find a load step that works...
-                            If .Counts(modelIndex) >= 0 And .IsValid = False Then
-                                loadStep = .Counts(modelIndex)
+                            If .FixedLoadStep(modelIndex) >= 0 And .SpecialMode = False Then
+                                loadStep = .FixedLoadStep(modelIndex)
                             Else
                                 loadStep = FirstKernel.FindOptimalLoadStep(2, 0, -1)
                                 If useSecondKernel Then
@@ -414,7 +414,7 @@ Partial Public Class MainForm
                             secondFlow = 0
 
                             'Test by shutting down load steps
-                            If .IsValid = False Then
+                            If .SpecialMode = False Then
                                 ' Single-kernel mode counts a point only with no errors and BHP
                                 ' strictly under the limit. Otherwise it keeps stepping Ps down.
                                 If loadStep >= 0 Then
@@ -429,12 +429,12 @@ Partial Public Class MainForm
                                     'ASSUME drive pressure is NOT GLC
                                     FirstKernel.ACI_CalcSinglePoint(loadStep, False, False)
                                     'make sure that safe speed limit is not part of errors found
-                                    If .Selected(modelIndex) And FirstKernel.ACI_ErrorsFound() = 4194304 Then
+                                    If .IgnoreSafeSpeed(modelIndex) And FirstKernel.ACI_ErrorsFound() = 4194304 Then
                                         FirstKernel.ACI_SetErrorsFound(0)
                                     End If
                                     If FirstKernel.ACI_ErrorsFound() = 0 And FirstKernel.ACI_SinglePointUnitBHP() < bhpLimit Then 'one point is sufficient
-                                        .Values(modelIndex) += FirstKernel.ACI_SinglePointUnitFlow()
-                                        .Indexes(modelIndex) += 1
+                                        .TotalFlow(modelIndex) += FirstKernel.ACI_SinglePointUnitFlow()
+                                        .CoveredPoints(modelIndex) += 1
                                         Exit For
                                     End If
                                 End If
@@ -451,7 +451,7 @@ Partial Public Class MainForm
                                     'ASSUME drive pressure is NOT GLC
                                     FirstKernel.ACI_CalcSinglePoint(loadStep, False, False)
                                     'make sure that safe speed limit is not part of errors found
-                                    If .Selected(modelIndex) And FirstKernel.ACI_ErrorsFound() = 4194304 Then
+                                    If .IgnoreSafeSpeed(modelIndex) And FirstKernel.ACI_ErrorsFound() = 4194304 Then
                                         FirstKernel.ACI_SetErrorsFound(0)
                                     End If
                                     If FirstKernel.ACI_ErrorsFound() = 0 And FirstKernel.ACI_SinglePointUnitBHP() < bhpLimit Then 'one point is sufficient
@@ -472,7 +472,7 @@ Partial Public Class MainForm
                                     'ASSUME drive pressure is NOT GLC
                                     SecondKernel.ACI_CalcSinglePoint(secondLoadStep, False, False)
                                     'make sure that safe speed limit is not part of errors found
-                                    If .Selected(modelIndex) And SecondKernel.ACI_ErrorsFound() = 4194304 Then
+                                    If .IgnoreSafeSpeed(modelIndex) And SecondKernel.ACI_ErrorsFound() = 4194304 Then
                                         SecondKernel.ACI_SetErrorsFound(0)
                                     End If
                                     If SecondKernel.ACI_ErrorsFound() = 0 And SecondKernel.ACI_SinglePointUnitBHP() < secondBhpLimit Then 'one point is sufficient
@@ -485,8 +485,8 @@ Partial Public Class MainForm
                                     ' The point counts as covered once either kernel found a step,
                                     ' even if both flows stayed 0 after errors or overload. The
                                     ' step-down stops there.
-                                    .Values(modelIndex) += Math.Max(firstFlow, secondFlow)
-                                    .Indexes(modelIndex) += 1
+                                    .TotalFlow(modelIndex) += Math.Max(firstFlow, secondFlow)
+                                    .CoveredPoints(modelIndex) += 1
                                     Exit For
                                 Else
                                     'No points found
@@ -552,8 +552,8 @@ Partial Public Class MainForm
             maxCount = 0
             ' maxCount is the largest number of covered points of any model.
             For modelIndex = 1 To 50
-                If .Indexes(modelIndex) > maxCount Then
-                    maxCount = .Indexes(modelIndex)
+                If .CoveredPoints(modelIndex) > maxCount Then
+                    maxCount = .CoveredPoints(modelIndex)
                 End If
             Next
 
@@ -568,8 +568,8 @@ Partial Public Class MainForm
             ' model on a tie. Because every ratio beats -1, bestModel is at least 1 after this
             ' loop. Ranking uses the totals before unit conversion.
             For modelIndex = 1 To 50
-                If .Values(modelIndex) / maxCount > maxRatio Then
-                    maxRatio = .Values(modelIndex) / maxCount
+                If .TotalFlow(modelIndex) / maxCount > maxRatio Then
+                    maxRatio = .TotalFlow(modelIndex) / maxCount
                     bestModel = modelIndex
                 End If
             Next
@@ -578,25 +578,25 @@ Partial Public Class MainForm
             For modelIndex = 1 To 50
                 ' Totals are treated as MMSCFD and converted to the display unit only for the
                 ' report.
-                .Values(modelIndex) = UnitConvert23.Convert(.Values(modelIndex), UnitConversion.UnitTypeEnum.TypeFlowRate, "MMSCFD", UnitConvert23.DisplayUnit)
+                .TotalFlow(modelIndex) = UnitConvert23.Convert(.TotalFlow(modelIndex), UnitConversion.UnitTypeEnum.TypeFlowRate, "MMSCFD", UnitConvert23.DisplayUnit)
             Next
 
             For modelIndex = 1 To 50
 
-                If .Flags(modelIndex) Then
+                If .ModelEvaluated(modelIndex) Then
                     lineText = "Model-" & Convert.ToString(Grid1.Item(0, modelIndex - 1).Value) & ":" & vbCrLf
 
                     ' Only models with more than one covered point are printed in figures and
                     ' added to coveredPoints. A model with exactly one covered point is reported
                     ' like one with none.
-                    If .Indexes(modelIndex) > 1 Then
-                        coveredPoints += .Indexes(modelIndex)
-                        lineText &= Strings.Right(Space(12) & Format(.Indexes(modelIndex), "##,##0"), 12) & ": " & Helpers._resources.GetString("sReport05") & vbCrLf
-                        lineText &= Strings.Right(Space(12) & Format(.Values(modelIndex), "###,###,###,##0.00"), 12) & ": " & Helpers._resources.GetString("sReport06") & " (" & UnitConvert23.DisplayUnit & ")" & vbCrLf
+                    If .CoveredPoints(modelIndex) > 1 Then
+                        coveredPoints += .CoveredPoints(modelIndex)
+                        lineText &= Strings.Right(Space(12) & Format(.CoveredPoints(modelIndex), "##,##0"), 12) & ": " & Helpers._resources.GetString("sReport05") & vbCrLf
+                        lineText &= Strings.Right(Space(12) & Format(.TotalFlow(modelIndex), "###,###,###,##0.00"), 12) & ": " & Helpers._resources.GetString("sReport06") & " (" & UnitConvert23.DisplayUnit & ")" & vbCrLf
                         ' Average per covered point of this model.
-                        lineText &= Strings.Right(Space(12) & Format(.Values(modelIndex) / .Indexes(modelIndex), "#######0.00"), 12) & ": " & Helpers._resources.GetString("sReport07") & " (" & UnitConvert23.DisplayUnit & ")" & vbCrLf
+                        lineText &= Strings.Right(Space(12) & Format(.TotalFlow(modelIndex) / .CoveredPoints(modelIndex), "#######0.00"), 12) & ": " & Helpers._resources.GetString("sReport07") & " (" & UnitConvert23.DisplayUnit & ")" & vbCrLf
                         ' Average over maxCount, the value used for ranking.
-                        lineText &= Strings.Right(Space(12) & Format(.Values(modelIndex) / maxCount, "#######0.00"), 12) & ": " & Helpers._resources.GetString("sReport08") & " (" & UnitConvert23.DisplayUnit & ")" & vbCrLf
+                        lineText &= Strings.Right(Space(12) & Format(.TotalFlow(modelIndex) / maxCount, "#######0.00"), 12) & ": " & Helpers._resources.GetString("sReport08") & " (" & UnitConvert23.DisplayUnit & ")" & vbCrLf
                     Else
                         lineText &= "  " & Helpers._resources.GetString("sReport04") & vbCrLf
                     End If
@@ -607,7 +607,7 @@ Partial Public Class MainForm
 
             modelsFound = 0
             For modelIndex = 1 To 50
-                If .Flags(modelIndex) Then
+                If .ModelEvaluated(modelIndex) Then
                     modelsFound = 1
                     Exit For
                 End If

@@ -114,16 +114,16 @@ Partial Public Class MainForm
                                 value = GetPathPart(Helpers._filePath, True) & GetPathPart(value, False)
                             End If
                         End If
-                        .Tokens(index).Delimiters = value.ToCharArray()
+                        .Models(index).ViewerFile = value.ToCharArray()
                         ' This fills row index-1, so the grid must already have at least 50 rows.
                         PopulateLoadSteps(index)
                     Next
 
                     value = reader.ReadString
-                    .Separators = value
+                    .SuctionPressureUnit = value
                     Me.UnitConvert1.DisplayUnit = value
                     value = reader.ReadString
-                    .Terminators = value
+                    .DischargePressureUnit = value
                     Me.UnitConvert3.DisplayUnit = value
 
                     For index = 1 To 6
@@ -131,90 +131,90 @@ Partial Public Class MainForm
                         ' loop below reuses those same controls for values.
                         Dim unitControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(7 + 2 * index)), UnitConversion.UnitConvert)
                         value = reader.ReadString.ToString
-                        .Buffers(index).Data = value.ToCharArray()
+                        .StageTemperatureUnits(index).Data = value.ToCharArray()
                         unitControl.DisplayUnit = Trim(value)
                     Next
 
                     value = reader.ReadString.ToString
-                    .Suffix = value.ToCharArray()
+                    .AmbientTemperatureUnit = value.ToCharArray()
                     UnitConvert21.DisplayUnit = value
                     value = reader.ReadString.ToString
-                    .Prefix = value.ToCharArray()
+                    .PressureDifferenceUnit = value.ToCharArray()
                     UnitConvert22.DisplayUnit = value
                     value = reader.ReadString.ToString
-                    .Codes = value.ToCharArray()
+                    .FlowUnit = value.ToCharArray()
                     UnitConvert23.DisplayUnit = value
 
                     ' Each Single goes through ToString and ParseSingle in the current culture.
                     ' Anything unparseable becomes 0.
                     value = reader.ReadSingle().ToString
-                    .Origin.X = ParseSingle(value)
-                    UnitConvert0.ReturnValue = Format(.Origin.X, "####0.00")
+                    .SuctionPressure.Minimum = ParseSingle(value)
+                    UnitConvert0.ReturnValue = Format(.SuctionPressure.Minimum, "####0.00")
                     value = reader.ReadSingle().ToString
-                    .Origin.Y = ParseSingle(value)
-                    UnitConvert1.ReturnValue = Format(.Origin.Y, "####0.00")
+                    .SuctionPressure.Maximum = ParseSingle(value)
+                    UnitConvert1.ReturnValue = Format(.SuctionPressure.Maximum, "####0.00")
 
                     value = reader.ReadSingle().ToString
-                    .Offset.X = ParseSingle(value)
-                    UnitConvert2.ReturnValue = Format(.Offset.X, "####0.00")
+                    .DischargePressure.Minimum = ParseSingle(value)
+                    UnitConvert2.ReturnValue = Format(.DischargePressure.Minimum, "####0.00")
                     value = reader.ReadSingle().ToString
-                    .Offset.Y = ParseSingle(value)
-                    UnitConvert3.ReturnValue = Format(.Offset.Y, "####0.00")
+                    .DischargePressure.Maximum = ParseSingle(value)
+                    UnitConvert3.ReturnValue = Format(.DischargePressure.Maximum, "####0.00")
 
                     value = reader.ReadSingle.ToString
-                    .MinBounds.X = ParseSingle(value)
-                    UnitConvert4.ReturnValue = CStr(Format(.MinBounds.X, "###0"))
+                    .Speed.Minimum = ParseSingle(value)
+                    UnitConvert4.ReturnValue = CStr(Format(.Speed.Minimum, "###0"))
                     value = reader.ReadSingle.ToString
-                    .MinBounds.Y = ParseSingle(value)
-                    UnitConvert5.ReturnValue = Format(.MinBounds.Y, "###0")
+                    .Speed.Maximum = ParseSingle(value)
+                    UnitConvert5.ReturnValue = Format(.Speed.Maximum, "###0")
 
                     value = reader.ReadSingle.ToString
-                    .MaxBounds.X = ParseSingle(value)
-                    UnitConvert6.ReturnValue = Format(.MaxBounds.X, "##0.0")
+                    .Torque.Minimum = ParseSingle(value)
+                    UnitConvert6.ReturnValue = Format(.Torque.Minimum, "##0.0")
                     value = reader.ReadSingle.ToString
-                    .MaxBounds.Y = ParseSingle(value)
-                    UnitConvert7.ReturnValue = Format(.MaxBounds.Y, "##0.0")
+                    .Torque.Maximum = ParseSingle(value)
+                    UnitConvert7.ReturnValue = Format(.Torque.Maximum, "##0.0")
 
                     For index = 1 To 6
                         ' Low values go to UnitConvert8, 10 … 18 and high values to 9, 11 … 19.
                         ' For example, index 3 uses UnitConvert12 and 13.
                         Dim unitControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(6 + 2 * index)), UnitConversion.UnitConvert)
                         value = reader.ReadSingle.ToString
-                        .Points(index).X = ParseSingle(value)
-                        unitControl.ReturnValue = Format(.Points(index).X, "##0.0")
+                        .StageTemperatures(index).Minimum = ParseSingle(value)
+                        unitControl.ReturnValue = Format(.StageTemperatures(index).Minimum, "##0.0")
                         Dim highControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(7 + 2 * index)), UnitConversion.UnitConvert)
                         value = reader.ReadSingle.ToString
-                        .Points(index).Y = ParseSingle(value)
-                        highControl.ReturnValue = Format(.Points(index).Y, "##0.0")
+                        .StageTemperatures(index).Maximum = ParseSingle(value)
+                        highControl.ReturnValue = Format(.StageTemperatures(index).Maximum, "##0.0")
                     Next
 
 
                     value = reader.ReadInt32.ToString
-                    .Revision = CInt(ParseSingle(value))
+                    .PointCountIndex = CInt(ParseSingle(value))
                     Math.Min(2, Math.Max(0, CInt(value)))
-                    ComboBox1.SelectedIndex = .Revision
+                    ComboBox1.SelectedIndex = .PointCountIndex
                     value = reader.ReadSingle.ToString
-                    .Anchor.X = CSng(value)
-                    UnitConvert20.ReturnValue = Format(.Anchor.X, "##0.0")
+                    .AmbientTemperature.Minimum = CSng(value)
+                    UnitConvert20.ReturnValue = Format(.AmbientTemperature.Minimum, "##0.0")
                     value = reader.ReadSingle.ToString
-                    .Anchor.Y = CSng(value)
-                    UnitConvert21.ReturnValue = Format(.Anchor.Y, "##0.0")
+                    .AmbientTemperature.Maximum = CSng(value)
+                    UnitConvert21.ReturnValue = Format(.AmbientTemperature.Maximum, "##0.0")
 
                     For index = 1 To 50
-                        ' There are 50 records of four fields each, in this order: enabled, count,
-                        ' selected, weight.
+                        ' There are 50 records of four fields each, in this order: step down Ps,
+                        ' fixed load step, ignore safe speed, lowest Ps.
                         value = reader.ReadBoolean.ToString
-                        .Enabled(index) = CBool(value)
+                        .StepDownSuction(index) = CBool(value)
                         value = reader.ReadInt32.ToString
-                        .Counts(index) = CInt(value)
+                        .FixedLoadStep(index) = CInt(value)
                         value = reader.ReadBoolean.ToString
-                        .Selected(index) = CBool(value)
+                        .IgnoreSafeSpeed(index) = CBool(value)
                         value = reader.ReadSingle.ToString
-                        .Weights(index) = CSng(value)
+                        .LowestSuction(index) = CSng(value)
                     Next
                     value = reader.ReadSingle.ToString
-                    .Scale = CSng(value)
-                    UnitConvert22.ReturnValue = Format(.Scale, "##########0.0")
+                    .MaxPressureDifference = CSng(value)
+                    UnitConvert22.ReturnValue = Format(.MaxPressureDifference, "##########0.0")
 
                     ' Older files may end after the scale value. Each trailing block is read only
                     ' while bytes remain, so a file with the first block but not the second still
@@ -224,12 +224,12 @@ Partial Public Class MainForm
                             value = reader.ReadString
                             Grid1(0, index).Value = value
                         Next
-                        .Width = reader.ReadSingle
+                        .AtmPressure = reader.ReadSingle
 
                     End If
 
                     If reader.BaseStream.Position < reader.BaseStream.Length Then
-                        .IsValid = reader.ReadByte <> 0
+                        .SpecialMode = reader.ReadByte <> 0
 
                         For index = 1 To 50
                             value = reader.ReadString
@@ -239,16 +239,16 @@ Partial Public Class MainForm
                                     value = GetPathPart(Helpers._filePath, True) & GetPathPart(value, False)
                                 End If
                             End If
-                            .Tokens(index).Quotes = value.ToCharArray()
+                            .Models(index).SecondaryViewerFile = value.ToCharArray()
                         Next
                     End If
 
 
                 End With
             End Using ' reader
-            ' This runs after the reader is closed and uses Width. Width is only read when the
+            ' This runs after the reader is closed and uses AtmPressure, which is only read when the
             ' first trailing block is present.
-            Helpers.ApplyAtmPressure(Me, Helpers.Config.Width)
+            Helpers.ApplyAtmPressure(Me, Helpers.Config.AtmPressure)
         Catch ex As Exception
             MsgBox("An error has occurred. Contact Contoso for help", MsgBoxStyle.OkOnly, "eRCM Evaluator")
             ResetForm()
@@ -269,15 +269,15 @@ Partial Public Class MainForm
         Dim stepIndex As Integer
 
 
-        With Helpers.Config.Tokens(tokenIndex)
-            ' Item 0 is a placeholder, so load step n sits at Items(n). RefreshGrid uses Counts
+        With Helpers.Config.Models(tokenIndex)
+            ' Item 0 is a placeholder, so load step n sits at Items(n). RefreshGrid uses FixedLoadStep
             ' directly as that item index.
             Dim cell As DataGridViewComboBoxCell = Grid1(5, tokenIndex - 1)
             cell.Items.Clear()
             cell.Items.Add("Load Steps")
 
-            If IO.File.Exists(New String(.Delimiters)) Then
-                FirstKernel.eRCMViewerFilename = New String(.Delimiters)
+            If IO.File.Exists(New String(.ViewerFile)) Then
+                FirstKernel.eRCMViewerFilename = New String(.ViewerFile)
                 For stepIndex = 1 To FirstKernel.NumberOfLoadSteps
                     cell.Items.Add(FirstKernel.LoadStepName(stepIndex))
                 Next
@@ -291,29 +291,29 @@ Partial Public Class MainForm
             With Helpers.Config
 
                 ' Grid row r shows entry r+1 of each Config array.
-                For index = 0 To Helpers.Config.Tokens.GetUpperBound(0) - 1 'Each item is a separate destination
-                    If .Enabled(index + 1) = True Then
+                For index = 0 To Helpers.Config.Models.GetUpperBound(0) - 1 'Each item is a separate destination
+                    If .StepDownSuction(index + 1) = True Then
                         Grid1(1, index).Value = True
                         Grid1(2, index).Style.BackColor = Color.White
-                        Grid1(2, index).Value = Format(.Weights(index + 1), "###0.0")
+                        Grid1(2, index).Value = Format(.LowestSuction(index + 1), "###0.0")
                         Grid1(2, index).ReadOnly = False
                     Else
                         Grid1(1, index).Value = False
-                        ' A disabled row shows 0, but the stored weight is left unchanged.
+                        ' A disabled row shows 0, but the stored lowest Ps is left unchanged.
                         Grid1(2, index).Value = 0
                         Grid1(2, index).Style.BackColor = Color.LightGray
                         Grid1(2, index).ReadOnly = True
                     End If
 
-                    If .Selected(index + 1) = True Then
+                    If .IgnoreSafeSpeed(index + 1) = True Then
                         Grid1(3, index).Value = True
                     Else
                         Grid1(3, index).Value = False
                     End If
 
-                    If .Counts(index + 1) > 0 Then
+                    If .FixedLoadStep(index + 1) > 0 Then
                         With CType(Grid1(5, index), DataGridViewComboBoxCell)
-                            .Value = .Items(Helpers.Config.Counts(index + 1))
+                            .Value = .Items(Helpers.Config.FixedLoadStep(index + 1))
                         End With
                         Grid1(5, index).Style.BackColor = Color.White
                         Grid1(5, index).ReadOnly = False
@@ -328,11 +328,11 @@ Partial Public Class MainForm
                         Grid1(4, index).Value = False
                         ' A count of zero is stored back as -1, so after a refresh "no load step"
                         ' is always -1.
-                        .Counts(index + 1) = -1
+                        .FixedLoadStep(index + 1) = -1
                     End If
-                    Grid1(6, index).Value = New String(Helpers.Config.Tokens(index + 1).Delimiters)
+                    Grid1(6, index).Value = New String(Helpers.Config.Models(index + 1).ViewerFile)
                 Next
-                UnitConvert22.ReturnValue = Format(.Scale, "#########0.0")
+                UnitConvert22.ReturnValue = Format(.MaxPressureDifference, "#########0.0")
 
             End With
         Catch ex As Exception

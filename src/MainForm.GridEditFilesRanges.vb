@@ -22,18 +22,18 @@ Partial Public Class MainForm
 
         Select Case e.ColumnIndex
             Case 1   'Name of Unit
-                Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
+                Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
                 ' An unchecked unit is stored with value 0 and its value cell is locked until it
                 ' is checked again.
                 If Grid1.CurrentCell.Value = False Then
                     'Make operational category blank and set value to zero
                     Grid1(2, Grid1.CurrentCell.RowIndex).ReadOnly = True
                     Grid1(2, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.LightGray
-                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = 0
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = 0
                 Else
                     Grid1(2, Grid1.CurrentCell.RowIndex).ReadOnly = False
                     Grid1(2, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.White
-                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(CStr(Grid1(2, e.RowIndex).Value))
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(CStr(Grid1(2, e.RowIndex).Value))
                 End If
                 Grid1.EndEdit()
             Case 2  'Units
@@ -42,7 +42,7 @@ Partial Public Class MainForm
                 ' label.
                 If Value = "" Or Value = Nothing Then
                     'Insert a zero if user tries to erase value
-                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = 0
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = 0
                     _dataChanged = True
                     Exit Sub
                 Else
@@ -50,16 +50,16 @@ Partial Public Class MainForm
                     If ParseSingle(Grid1(e.ColumnIndex, e.RowIndex).Value) > CSng(5000) Then    'Limit of 5000 psi
                         'EDITED:  03/28/13 This should no longer be needed...data cannot be entered if the value is greater than this
                         Grid1(e.ColumnIndex, e.RowIndex).Value = 5000    'Limit of 5000 psi
-                        Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
+                        Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
                     ElseIf ParseSingle(Grid1(e.ColumnIndex, e.RowIndex).Value) < CSng(0) Then
                         Grid1(e.ColumnIndex, e.RowIndex).Value = 0
-                        Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
+                        Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
                     Else
-                        Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(Grid1.CurrentCell.Value)
+                        Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(Grid1.CurrentCell.Value)
                     End If
                 End If
             Case 3  'Experience Consequence
-                Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
+                Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
                 Grid1.EndEdit()
             Case 4  'Recovery Consequence  
                 ' Without a recovery consequence the mechanism is stored as -1 and its cell is
@@ -68,7 +68,7 @@ Partial Public Class MainForm
                     'Make recovery mechanism blank and set value to -1
                     Grid1(5, Grid1.CurrentCell.RowIndex).ReadOnly = True
                     Grid1(5, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.LightGray
-                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = -1
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = -1
                     Grid1.EndEdit()
                 Else
                     'Set recovery mechanism to the chosen value
@@ -79,7 +79,7 @@ Partial Public Class MainForm
                     ' matches, the stored value stays as it was.
                     For x = 0 To cbo1.Items.Count - 1
                         If cbo1.Value = cbo1.Items(x) Then
-                            Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = x
+                            Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = x
                             Exit For
                         End If
                     Next
@@ -97,11 +97,11 @@ Partial Public Class MainForm
                 ' Both no match and the item at index 0 store -1. The early exit skips hiding the
                 ' progress bar and label.
                 If Value = "" Or x = 0 Then
-                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = -1
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = -1
                     _dataChanged = True
                     Exit Sub
                 Else
-                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = x
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = x
                 End If
             Case 7  'System Description
                 Value = Grid1.CurrentCell.Value
@@ -110,7 +110,7 @@ Partial Public Class MainForm
                 If Value = Nothing Then
                     Value = ""
                 End If
-                Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters = Value.ToCharArray
+                Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile = Value.ToCharArray
 
         End Select
         ' Columns not listed above, such as 6, only mark the data as changed.

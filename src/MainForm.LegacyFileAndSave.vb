@@ -27,7 +27,7 @@ Partial Public Class MainForm
                                 line = GetPathPart(Helpers._filePath, True) & GetPathPart(line, False)
                             End If
                         End If
-                        .Tokens(i).Delimiters = line.ToCharArray()
+                        .Models(i).ViewerFile = line.ToCharArray()
                         PopulateLoadSteps(i)
                     Next i
 
@@ -35,32 +35,32 @@ Partial Public Class MainForm
 
                     Call SetImperialUnits()
                     line = reader.ReadLine()
-                    .Origin.X = ParseSingle(line)
+                    .SuctionPressure.Minimum = ParseSingle(line)
                     ' Formatting and then converting back rounds only the displayed value, e.g.
                     ' 12.3456 shows as 12.35. The value in Config keeps full precision.
-                    UnitConvert0.DisplayValue = CSng(Format(.Origin.X, "####0.00"))
+                    UnitConvert0.DisplayValue = CSng(Format(.SuctionPressure.Minimum, "####0.00"))
                     line = reader.ReadLine()
-                    .Origin.Y = ParseSingle(line)
-                    UnitConvert1.DisplayValue = CSng(Format(.Origin.Y, "####0.00"))
+                    .SuctionPressure.Maximum = ParseSingle(line)
+                    UnitConvert1.DisplayValue = CSng(Format(.SuctionPressure.Maximum, "####0.00"))
                     line = reader.ReadLine()
-                    .Offset.X = ParseSingle(line)
-                    UnitConvert2.DisplayValue = CSng(Format(.Offset.X, "####0.00"))
+                    .DischargePressure.Minimum = ParseSingle(line)
+                    UnitConvert2.DisplayValue = CSng(Format(.DischargePressure.Minimum, "####0.00"))
                     line = reader.ReadLine()
-                    .Offset.Y = ParseSingle(line)
-                    UnitConvert3.DisplayValue = CSng(Format(.Offset.Y, "####0.00"))
+                    .DischargePressure.Maximum = ParseSingle(line)
+                    UnitConvert3.DisplayValue = CSng(Format(.DischargePressure.Maximum, "####0.00"))
                     line = reader.ReadLine()
-                    .MinBounds.X = ParseSingle(line)
+                    .Speed.Minimum = ParseSingle(line)
                     ' These bounds show as whole numbers, e.g. 1499.6 shows as 1500.
-                    UnitConvert4.DisplayValue = CSng(Format(.MinBounds.X, "###0"))
+                    UnitConvert4.DisplayValue = CSng(Format(.Speed.Minimum, "###0"))
                     line = reader.ReadLine()
-                    .MinBounds.Y = ParseSingle(line)
-                    UnitConvert5.DisplayValue = CSng(Format(.MinBounds.Y, "###0"))
+                    .Speed.Maximum = ParseSingle(line)
+                    UnitConvert5.DisplayValue = CSng(Format(.Speed.Maximum, "###0"))
                     line = reader.ReadLine()
-                    .MaxBounds.X = ParseSingle(line)
-                    UnitConvert6.DisplayValue = CSng(Format(.MaxBounds.X, "##0.0"))
+                    .Torque.Minimum = ParseSingle(line)
+                    UnitConvert6.DisplayValue = CSng(Format(.Torque.Minimum, "##0.0"))
                     line = reader.ReadLine()
-                    .MaxBounds.Y = ParseSingle(line)
-                    UnitConvert7.DisplayValue = CSng(Format(.MaxBounds.Y, "##0.0"))
+                    .Torque.Maximum = ParseSingle(line)
+                    UnitConvert7.DisplayValue = CSng(Format(.Torque.Maximum, "##0.0"))
 
                     For i = 1 To 6
                         Dim uc As UnitConvert
@@ -69,74 +69,74 @@ Partial Public Class MainForm
                         ' values, the same mapping CopyControlsToState uses.
                         uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
                         line = reader.ReadLine()
-                        .Points(i).X = ParseSingle(line)
-                        uc.DisplayValue = CSng(Format(.Points(i).X, "##0.0"))
+                        .StageTemperatures(i).Minimum = ParseSingle(line)
+                        uc.DisplayValue = CSng(Format(.StageTemperatures(i).Minimum, "##0.0"))
                         uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(7 + (2 * i)))), UnitConvert)
                         line = reader.ReadLine()
-                        .Points(i).Y = ParseSingle(line)
-                        uc.DisplayValue = CSng(Format(.Points(i).Y, "##0.0"))
+                        .StageTemperatures(i).Maximum = ParseSingle(line)
+                        uc.DisplayValue = CSng(Format(.StageTemperatures(i).Maximum, "##0.0"))
                     Next i
                     line = reader.ReadLine()
                     ' CInt rounds to the nearest integer. The result becomes
                     ' ComboBox1.SelectedIndex, so a value outside the list throws and the catch
                     ' block resets the form.
-                    .Revision = CInt(ParseSingle(line))
+                    .PointCountIndex = CInt(ParseSingle(line))
                     Call Math.Min(2.0F, Math.Max(0.0F, ParseSingle(line)))
-                    ComboBox1.SelectedIndex = .Revision
+                    ComboBox1.SelectedIndex = .PointCountIndex
                     ' Each trailing section is optional. A file that ends early stops at the last
                     ' complete section, and the later sections get defaults. If even the anchor
                     ' pair is missing, the values below keep whatever they held before.
                     If reader.Peek() <> -1 Then
                         line = reader.ReadLine()
-                        .Anchor.X = ParseSingle(line)
-                        UnitConvert20.DisplayValue = CSng(Format(.Anchor.X, "##0.0"))
+                        .AmbientTemperature.Minimum = ParseSingle(line)
+                        UnitConvert20.DisplayValue = CSng(Format(.AmbientTemperature.Minimum, "##0.0"))
                         line = reader.ReadLine()
-                        .Anchor.Y = ParseSingle(line)
-                        UnitConvert21.DisplayValue = CSng(Format(.Anchor.Y, "##0.0"))
+                        .AmbientTemperature.Maximum = ParseSingle(line)
+                        UnitConvert21.DisplayValue = CSng(Format(.AmbientTemperature.Maximum, "##0.0"))
                         If reader.Peek() <> -1 Then
                             For i = 1 To 10
                                 line = reader.ReadLine()
                                 ' CBool accepts "True", "False" or numeric text. Any other text
                                 ' throws and is handled by the reset in the catch block.
-                                .Enabled(i) = CBool(line)
+                                .StepDownSuction(i) = CBool(line)
                                 line = reader.ReadLine()
-                                .Counts(i) = CInt(ParseSingle(line))
+                                .FixedLoadStep(i) = CInt(ParseSingle(line))
                             Next i
                             If reader.Peek() <> -1 Then
                                 For i = 1 To 10
                                     line = reader.ReadLine()
-                                    .Selected(i) = CBool(line)
+                                    .IgnoreSafeSpeed(i) = CBool(line)
                                     line = reader.ReadLine()
-                                    .Weights(i) = ParseSingle(line)
+                                    .LowestSuction(i) = ParseSingle(line)
                                 Next i
 
                                 If reader.Peek() <> -1 Then
                                     line = reader.ReadLine()
-                                    .Scale = ParseSingle(line)
-                                    UnitConvert22.DisplayValue = CSng(Format(.Scale, "#########0.0"))
+                                    .MaxPressureDifference = ParseSingle(line)
+                                    UnitConvert22.DisplayValue = CSng(Format(.MaxPressureDifference, "#########0.0"))
                                 Else
                                     ' Without a stored scale the default is 99999.
-                                    .Scale = 99999.0F
-                                    UnitConvert22.DisplayValue = CSng(Format(.Scale, "#########0.0"))
+                                    .MaxPressureDifference = 99999.0F
+                                    UnitConvert22.DisplayValue = CSng(Format(.MaxPressureDifference, "#########0.0"))
                                 End If
 
-                            Else ' Initialize selection to false and weight to zero.
+                            Else ' Initialize ignore-speed to false and lowest Ps to zero.
                                 For i = 1 To 10
-                                    .Selected(i) = False
-                                    .Weights(i) = 0.0F 'Initialize to zero
+                                    .IgnoreSafeSpeed(i) = False
+                                    .LowestSuction(i) = 0.0F 'Initialize to zero
                                 Next i
                             End If
 
                         Else ' Initialize as if no file exists
                             For i = 1 To 10
-                                .Enabled(i) = False
-                                ' A count of -1 marks a row with no count. RefreshGrid2 treats any
-                                ' count of 0 or less the same way.
-                                .Counts(i) = -1
+                                .StepDownSuction(i) = False
+                                ' A load step of -1 marks a row with no fixed load step. RefreshGrid2
+                                ' treats any step of 0 or less the same way.
+                                .FixedLoadStep(i) = -1
                             Next i
                             For i = 1 To 10
-                                .Selected(i) = False
-                                .Weights(i) = 0.0F 'Initialize to zero
+                                .IgnoreSafeSpeed(i) = False
+                                .LowestSuction(i) = 0.0F 'Initialize to zero
                             Next i
                         End If
                     End If
@@ -155,7 +155,7 @@ Partial Public Class MainForm
         ' Grid rows 0 to 9 match Config entries 1 to 10, because the Config arrays are indexed
         ' from 1. This runs only after a load that succeeded.
         For i = 0 To 9
-            Grid1.Item(6, i).Value = New String(Helpers.Config.Tokens(i + 1).Delimiters)
+            Grid1.Item(6, i).Value = New String(Helpers.Config.Models(i + 1).ViewerFile)
         Next i
         Call RefreshGrid2()
         _dataChanged = False
@@ -166,12 +166,12 @@ Partial Public Class MainForm
         Dim i As Integer
         With Helpers.Config
             For i = 0 To 9
-                ' Disabled rows show a weight of 0 in a grey read-only cell. The stored weight is
-                ' not changed.
-                If .Enabled(i + 1) = True Then
+                ' Disabled rows show a lowest Ps of 0 in a grey read-only cell. The stored value is not
+                ' changed.
+                If .StepDownSuction(i + 1) = True Then
                     Grid1.Item(1, i).Value = True
                     Grid1.Item(2, i).Style.BackColor = Color.White
-                    Grid1.Item(2, i).Value = Format(.Weights(i + 1), "###0.0")
+                    Grid1.Item(2, i).Value = Format(.LowestSuction(i + 1), "###0.0")
                     Grid1.Item(2, i).ReadOnly = False
                 Else
                     Grid1.Item(1, i).Value = False
@@ -179,16 +179,16 @@ Partial Public Class MainForm
                     Grid1.Item(2, i).Value = 0
                     Grid1.Item(2, i).ReadOnly = True
                 End If
-                If .Selected(i + 1) = True Then
+                If .IgnoreSafeSpeed(i + 1) = True Then
                     Grid1.Item(3, i).Value = True
                 Else
                     Grid1.Item(3, i).Value = False
                 End If
-                If .Counts(i + 1) > 0 Then
+                If .FixedLoadStep(i + 1) > 0 Then
                     Grid1.Item(5, i).Style.BackColor = Color.White
                     ' The count is used directly as an index into the cell's Items, so it has to
                     ' be less than the number of items the cell holds.
-                    CType(Grid1.Item(5, i), DataGridViewComboBoxCell).Value = CType(Grid1.Item(5, i), DataGridViewComboBoxCell).Items(.Counts(i + 1))
+                    CType(Grid1.Item(5, i), DataGridViewComboBoxCell).Value = CType(Grid1.Item(5, i), DataGridViewComboBoxCell).Items(.FixedLoadStep(i + 1))
                     Grid1.Item(5, i).ReadOnly = False
                     Grid1.Item(4, i).Value = True
                 Else
@@ -198,7 +198,7 @@ Partial Public Class MainForm
                     Grid1.Item(4, i).Value = False
                 End If
             Next i
-            UnitConvert22.DisplayValue = CSng(Format(.Scale, "####0.0"))
+            UnitConvert22.DisplayValue = CSng(Format(.MaxPressureDifference, "####0.0"))
         End With
 
     End Sub
@@ -228,62 +228,62 @@ Partial Public Class MainForm
                 writer.Write("NORLETEC's eRCM Evaluator")
                 With Helpers.Config
                     For i = 1 To 50
-                        value = New String(.Tokens(i).Delimiters)
+                        value = New String(.Models(i).ViewerFile)
                         ' An empty title becomes a single space, so every entry is written as a
                         ' non-empty string.
                         If value = Nothing Then writer.Write(" ") Else writer.Write(value)
                     Next i
-                    value = New String(.Separators)
+                    value = New String(.SuctionPressureUnit)
                     writer.Write(value)
-                    value = New String(.Terminators)
+                    value = New String(.DischargePressureUnit)
                     writer.Write(value)
                     For i = 1 To 6
-                        value = New String(.Buffers(i).Data)
+                        value = New String(.StageTemperatureUnits(i).Data)
                         writer.Write(value)
                     Next i
-                    value = New String(.Suffix)
+                    value = New String(.AmbientTemperatureUnit)
                     writer.Write(value)
-                    value = New String(.Prefix)
+                    value = New String(.PressureDifferenceUnit)
                     writer.Write(value)
-                    value = New String(.Codes)
+                    value = New String(.FlowUnit)
                     writer.Write(value)
 
-                    writer.Write(.Origin.X)
-                    writer.Write(.Origin.Y)
-                    writer.Write(.Offset.X)
-                    writer.Write(.Offset.Y)
-                    writer.Write(.MinBounds.X)
-                    writer.Write(.MinBounds.Y)
-                    writer.Write(.MaxBounds.X)
-                    writer.Write(.MaxBounds.Y)
+                    writer.Write(.SuctionPressure.Minimum)
+                    writer.Write(.SuctionPressure.Maximum)
+                    writer.Write(.DischargePressure.Minimum)
+                    writer.Write(.DischargePressure.Maximum)
+                    writer.Write(.Speed.Minimum)
+                    writer.Write(.Speed.Maximum)
+                    writer.Write(.Torque.Minimum)
+                    writer.Write(.Torque.Maximum)
 
                     For i = 1 To 6
-                        writer.Write(.Points(i).X)
-                        writer.Write(.Points(i).Y)
+                        writer.Write(.StageTemperatures(i).Minimum)
+                        writer.Write(.StageTemperatures(i).Maximum)
                     Next i
-                    writer.Write(.Revision)
-                    writer.Write(.Anchor.X)
-                    writer.Write(.Anchor.Y)
+                    writer.Write(.PointCountIndex)
+                    writer.Write(.AmbientTemperature.Minimum)
+                    writer.Write(.AmbientTemperature.Maximum)
                     For i = 1 To 50
-                        writer.Write(.Enabled(i))
+                        writer.Write(.StepDownSuction(i))
                         ' A zero count is written as -1, and the in-memory state is changed as
                         ' well, so both agree that the row has no count.
-                        If .Counts(i) = 0 Then .Counts(i) = -1
-                        writer.Write(.Counts(i))
-                        writer.Write(.Selected(i))
-                        writer.Write(.Weights(i))
+                        If .FixedLoadStep(i) = 0 Then .FixedLoadStep(i) = -1
+                        writer.Write(.FixedLoadStep(i))
+                        writer.Write(.IgnoreSafeSpeed(i))
+                        writer.Write(.LowestSuction(i))
                     Next i
-                    writer.Write(.Scale)
+                    writer.Write(.MaxPressureDifference)
                     For i = 0 To 49
                         ' Convert.ToString gives an empty string for an empty cell. The grid needs
                         ' at least 50 rows, or the catch block reports an error.
                         value = Convert.ToString(Grid1.Item(0, i).Value)
                         writer.Write(value)
                     Next i
-                    writer.Write(.Width)
-                    writer.Write(.IsValid)
+                    writer.Write(.AtmPressure)
+                    writer.Write(.SpecialMode)
                     For i = 1 To 50
-                        value = New String(.Tokens(i).Quotes)
+                        value = New String(.Models(i).SecondaryViewerFile)
                         If value = Nothing Then writer.Write(" ") Else writer.Write(value)
                     Next i
                 End With
@@ -303,38 +303,38 @@ Partial Public Class MainForm
 
         With Helpers.Config
 
-            .Origin.X = UnitConvert0.ReturnValue
-            .Origin.Y = UnitConvert1.ReturnValue
-            .Offset.X = UnitConvert2.ReturnValue
-            .Offset.Y = UnitConvert3.ReturnValue
-            .MinBounds.X = UnitConvert4.ReturnValue
-            .MinBounds.Y = UnitConvert5.ReturnValue
-            .MaxBounds.X = UnitConvert6.ReturnValue
-            .MaxBounds.Y = UnitConvert7.ReturnValue
+            .SuctionPressure.Minimum = UnitConvert0.ReturnValue
+            .SuctionPressure.Maximum = UnitConvert1.ReturnValue
+            .DischargePressure.Minimum = UnitConvert2.ReturnValue
+            .DischargePressure.Maximum = UnitConvert3.ReturnValue
+            .Speed.Minimum = UnitConvert4.ReturnValue
+            .Speed.Maximum = UnitConvert5.ReturnValue
+            .Torque.Minimum = UnitConvert6.ReturnValue
+            .Torque.Maximum = UnitConvert7.ReturnValue
             For i = 1 To 6
                 uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
-                .Points(i).X = uc.ReturnValue
+                .StageTemperatures(i).Minimum = uc.ReturnValue
                 uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(7 + (2 * i)))), UnitConvert)
-                .Points(i).Y = uc.ReturnValue
+                .StageTemperatures(i).Maximum = uc.ReturnValue
             Next i
-            .Revision = ComboBox1.SelectedIndex
-            .Anchor.X = UnitConvert20.ReturnValue
-            .Anchor.Y = UnitConvert21.ReturnValue
-            .Scale = UnitConvert22.ReturnValue
+            .PointCountIndex = ComboBox1.SelectedIndex
+            .AmbientTemperature.Minimum = UnitConvert20.ReturnValue
+            .AmbientTemperature.Maximum = UnitConvert21.ReturnValue
+            .MaxPressureDifference = UnitConvert22.ReturnValue
             ' The unit text currently chosen on these controls is saved in these fields so that
             ' the unit selections are kept.
-            .Separators = UnitConvert1.DisplayUnit.ToCharArray()
-            .Terminators = UnitConvert3.DisplayUnit.ToCharArray()
+            .SuctionPressureUnit = UnitConvert1.DisplayUnit.ToCharArray()
+            .DischargePressureUnit = UnitConvert3.DisplayUnit.ToCharArray()
             For i = 1 To 6
                 ' Only the units of the English-side point controls (UnitConvert8, 10 through 18)
                 ' are stored.
                 uc = CType(Me.FindControlByName(gbRanges, ("UnitConvert" & CStr(6 + (2 * i)))), UnitConvert)
                 unit = uc.DisplayUnit
-                .Buffers(i).Data = unit.ToCharArray()
+                .StageTemperatureUnits(i).Data = unit.ToCharArray()
             Next i
-            .Suffix = UnitConvert21.DisplayUnit.ToCharArray()
-            .Prefix = UnitConvert22.DisplayUnit.ToCharArray()
-            .Codes = UnitConvert23.DisplayUnit.ToCharArray()
+            .AmbientTemperatureUnit = UnitConvert21.DisplayUnit.ToCharArray()
+            .PressureDifferenceUnit = UnitConvert22.DisplayUnit.ToCharArray()
+            .FlowUnit = UnitConvert23.DisplayUnit.ToCharArray()
         End With
     End Sub
 

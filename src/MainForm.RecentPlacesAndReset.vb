@@ -367,26 +367,26 @@ Partial Public Class MainForm
         Next
         Dim inner As Integer
         With Config
-            .Width = 14.7F
-            .Height = 14.7F
-            .Depth = 60
+            .AtmPressure = 14.7F
+            .BasePressure = 14.7F
+            .BaseTemperature = 60
             ' Config arrays are used from 1 to 50, while grid rows run from 0 to 49.
             For counter = 1 To 50
                 For inner = 1 To 512
-                    .Tokens(counter).Delimiters = "".ToCharArray()
-                    .Tokens(counter).Quotes = "".ToCharArray()
+                    .Models(counter).ViewerFile = "".ToCharArray()
+                    .Models(counter).SecondaryViewerFile = "".ToCharArray()
                 Next
-                .Tokens(counter).Value = ""
-                .Enabled(counter) = False
-                .Counts(counter) = -1
-                .Selected(counter) = False
-                .Weights(counter) = 0
+                .Models(counter).Name = ""
+                .StepDownSuction(counter) = False
+                .FixedLoadStep(counter) = -1
+                .IgnoreSafeSpeed(counter) = False
+                .LowestSuction(counter) = 0
             Next
-            .Revision = 1
-            .Scale = 99999
-            .IsValid = False
+            .PointCountIndex = 1
+            .MaxPressureDifference = 99999
+            .SpecialMode = False
         End With
-        ApplyAtmPressure(Me, Config.Width)
+        ApplyAtmPressure(Me, Config.AtmPressure)
         If ComboBox1.Items.Count > 0 Then
             ComboBox1.SelectedIndex = 1
         Else
@@ -407,9 +407,9 @@ Partial Public Class MainForm
         Dim counter As Integer
         With Config
             For counter = 1 To 50
-                .Values(counter) = 0
-                .Indexes(counter) = 0
-                .Threshold = 0
+                .TotalFlow(counter) = 0
+                .CoveredPoints(counter) = 0
+                .RandomSeed = 0
             Next
         End With
     End Sub

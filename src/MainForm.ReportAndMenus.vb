@@ -83,7 +83,7 @@ Partial Public Class MainForm
         Dim Count As Integer = 0
 
         For I = 1 To 50
-            If Config.Flags(I) Then
+            If Config.ModelEvaluated(I) Then
                 Count += 1
             End If
         Next I
@@ -94,8 +94,8 @@ Partial Public Class MainForm
             Report = Report & "Date: " & FormatDateTime(Now, DateFormat.LongDate) & vbCrLf & vbCrLf
             Report = Report & _resources.GetString("sReport01") & vbCrLf
             For I = 1 To 50
-                If Config.Flags(I) Then
-                    TempStr = New String(Config.Tokens(I).Delimiters)
+                If Config.ModelEvaluated(I) Then
+                    TempStr = New String(Config.Models(I).ViewerFile)
                     Report = Report & "Model-" & Convert.ToString(Grid1.Item(0, I - 1).Value) & ": " & TempStr & vbCrLf
                 End If
             Next I
@@ -174,21 +174,21 @@ Partial Public Class MainForm
 
         Grid1.Item(0, _rowCount).Value = "Model " & _rowCount + 1
         Grid1.Item(1, _rowCount).Value = False
-        Config.Enabled(_rowCount + 1) = False
+        Config.StepDownSuction(_rowCount + 1) = False
         Grid1.Item(2, _rowCount).Value = ""
         Grid1.Item(2, _rowCount).Style.BackColor = Color.LightGray
-        Config.Weights(_rowCount + 1) = 0
+        Config.LowestSuction(_rowCount + 1) = 0
         Grid1.Item(3, _rowCount).Value = False
-        Config.Selected(_rowCount + 1) = False
+        Config.IgnoreSafeSpeed(_rowCount + 1) = False
         Grid1.Item(4, _rowCount).Value = False
         Dim Combo2 As DataGridViewComboBoxCell = Grid1.Item(5, _rowCount)
         If Combo2.Items.Count > 0 Then Combo2.Value = Combo2.Items.Item(0)
         Grid1.Item(5, _rowCount).Style.BackColor = Color.LightGray
 
         ' -1 means no combo selection is stored for this model.
-        Config.Counts(_rowCount + 1) = -1
+        Config.FixedLoadStep(_rowCount + 1) = -1
         Grid1.Item(6, _rowCount).Value = ""
-        Config.Tokens(_rowCount + 1).Delimiters = ""
+        Config.Models(_rowCount + 1).ViewerFile = ""
     End Sub
 
     Private Sub CollapseGridFromMenu(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCollapseGrid.Click
@@ -313,16 +313,16 @@ Partial Public Class MainForm
         ' starts from what is on screen. They are read back afterwards because the dialog may
         ' change them.
         For I = 0 To Grid1.RowCount - 1
-            Config.Tokens(I + 1).Delimiters = Grid1.Item(6, I).Value
-            Config.Tokens(I + 1).Value = Grid1.Item(0, I).Value
+            Config.Models(I + 1).ViewerFile = Grid1.Item(6, I).Value
+            Config.Models(I + 1).Name = Grid1.Item(0, I).Value
         Next I
         frmDefineUnits.ShowDialog(Me)
-        ApplyAtmPressure(Me, Config.Width)
+        ApplyAtmPressure(Me, Config.AtmPressure)
         lblBaseConditions.Visible = False
 
         For I = 0 To Grid1.RowCount - 1
-            Grid1.Item(6, I).Value = New String(Config.Tokens(I + 1).Delimiters)
-            Grid1.Item(0, I).Value = Config.Tokens(I + 1).Value
+            Grid1.Item(6, I).Value = New String(Config.Models(I + 1).ViewerFile)
+            Grid1.Item(0, I).Value = Config.Models(I + 1).Name
             PopulateLoadSteps(I + 1)
         Next I
         _dataChanged = True

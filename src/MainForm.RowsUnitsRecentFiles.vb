@@ -90,15 +90,15 @@ Partial Public Class MainForm
                     ' Config entries are offset by one from grid rows. For example, grid row 3
                     ' uses Config index 4, and the row above it uses index 3. The current row's
                     ' Config values are saved here before they are overwritten.
-                    Dim blnLocationTempBool As Boolean = Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1)
-                    Dim sngLocationTempVal As Single = Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1)
-                    Dim blnLocationTempAmb As Boolean = Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1)
+                    Dim blnLocationTempBool As Boolean = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1)
+                    Dim sngLocationTempVal As Single = Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1)
+                    Dim blnLocationTempAmb As Boolean = Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1)
                     ' The fitting type is held as a String and turned back with CInt when it is
                     ' written to the other row.
-                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1), String)
+                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1), String)
                     ' New String copies the characters, so later writes to the shared Config entry
                     ' don't change this saved value.
-                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters)
+                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile)
 
                     Dim cmbobx1 As DataGridViewComboBoxCell
                     Dim cmbobx2 As DataGridViewComboBoxCell
@@ -128,11 +128,11 @@ Partial Public Class MainForm
                     cmbobx1.Value = cmbobx2.Value
                     Grid1.CurrentRow.Cells(6).Value = Grid1.Item(6, Grid1.CurrentCell.RowIndex - 1).Value
 
-                    Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex)
-                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Weights(Grid1.CurrentCell.RowIndex)
-                    Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Selected(Grid1.CurrentCell.RowIndex)
-                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Counts(Grid1.CurrentCell.RowIndex)
-                    Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters = Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex).Delimiters
+                    Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex)
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex)
+                    Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex)
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex)
+                    Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile = Helpers.Config.Models(Grid1.CurrentCell.RowIndex).ViewerFile
 
                     Grid1.Item(0, Grid1.CurrentCell.RowIndex - 1).Value = strCurrLocationName
                     Grid1.Item(1, Grid1.CurrentCell.RowIndex - 1).Value = blnCurrLocation
@@ -148,11 +148,11 @@ Partial Public Class MainForm
 
                     Grid1.Item(6, Grid1.CurrentCell.RowIndex - 1).Value = strCurrLocationEvaluationType
 
-                    Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex) = blnLocationTempBool
-                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex) = sngLocationTempVal
-                    Helpers.Config.Selected(Grid1.CurrentCell.RowIndex) = blnLocationTempAmb
-                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex) = CInt(strLocationInsertedFittingType)
-                    Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex).Delimiters = CType(strLocationInsertedEvaluationType, Char())
+                    Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex) = blnLocationTempBool
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex) = sngLocationTempVal
+                    Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex) = blnLocationTempAmb
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex) = CInt(strLocationInsertedFittingType)
+                    Helpers.Config.Models(Grid1.CurrentCell.RowIndex).ViewerFile = CType(strLocationInsertedEvaluationType, Char())
 
                 End If
 
@@ -170,11 +170,11 @@ Partial Public Class MainForm
                     Dim strCurrLocationFittingType As String = CType(Grid1.CurrentRow.Cells(5).Value, String)
                     Dim strCurrLocationEvaluationType As String = CType(Grid1.CurrentRow.Cells(6).Value, String)
 
-                    Dim blnLocationTempBool As Boolean = Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1)
-                    Dim sngLocationTempVal As Single = Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1)
-                    Dim blnLocationTempAmb As Boolean = Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1)
-                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1), String)
-                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters)
+                    Dim blnLocationTempBool As Boolean = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1)
+                    Dim sngLocationTempVal As Single = Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1)
+                    Dim blnLocationTempAmb As Boolean = Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1)
+                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1), String)
+                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile)
 
                     Dim cmbobx1 As DataGridViewComboBoxCell
                     Dim cmbobx2 As DataGridViewComboBoxCell
@@ -200,11 +200,11 @@ Partial Public Class MainForm
                     cmbobx1.Value = cmbobx2.Value
                     Grid1.CurrentRow.Cells(6).Value = Grid1.Item(6, Grid1.CurrentCell.RowIndex + 1).Value
 
-                    Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 2)
-                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 2)
-                    Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 2)
-                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 2)
-                    Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 1).Delimiters = Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 2).Delimiters
+                    Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 2)
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 2)
+                    Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 2)
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 2)
+                    Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile = Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 2).ViewerFile
 
                     Grid1.Item(0, Grid1.CurrentCell.RowIndex + 1).Value = strCurrLocationName
                     Grid1.Item(1, Grid1.CurrentCell.RowIndex + 1).Value = blnCurrLocation
@@ -218,11 +218,11 @@ Partial Public Class MainForm
                     cmbobx2.Value = cmbobxTemp.Value
                     Grid1.Item(6, Grid1.CurrentCell.RowIndex + 1).Value = strCurrLocationEvaluationType
 
-                    Helpers.Config.Enabled(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempBool
-                    Helpers.Config.Weights(Grid1.CurrentCell.RowIndex + 2) = sngLocationTempVal
-                    Helpers.Config.Selected(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempAmb
-                    Helpers.Config.Counts(Grid1.CurrentCell.RowIndex + 2) = CInt(strLocationInsertedFittingType)
-                    Helpers.Config.Tokens(Grid1.CurrentCell.RowIndex + 2).Delimiters = CType(strLocationInsertedEvaluationType, Char())
+                    Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempBool
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 2) = sngLocationTempVal
+                    Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempAmb
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 2) = CInt(strLocationInsertedFittingType)
+                    Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 2).ViewerFile = CType(strLocationInsertedEvaluationType, Char())
 
                 End If
 

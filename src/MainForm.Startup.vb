@@ -66,7 +66,7 @@ Partial Public Class MainForm
 		LoadRecentFiles()
 		LoadRecentPlaces()
 		ResetForm()
-		Helpers.ApplyAtmPressure(Me, Helpers.Config.Width)
+		Helpers.ApplyAtmPressure(Me, Helpers.Config.AtmPressure)
 		_isLoading = False
 		OpenCommandLineFile(".eef2", "eRCM Evaluator")
 		AutomaticUpdater1.UpdateType = wyDay.Controls.UpdateType.Automatic
@@ -290,32 +290,32 @@ Partial Public Class MainForm
 	End Function
 
 	Private Sub AllocateArrays()
-		Helpers.Config.Tokens = New Helpers.TextToken(50) {}
+		Helpers.Config.Models = New Helpers.Model(50) {}
 		Dim i As Long
 		' VB array bounds are inclusive, so (50) gives 51 slots, 0 to 50. The model arrays can
 		' then be indexed directly by the 1-based model number, as IsLoadStepValid does.
 		For i = 0 To 50
-			Helpers.Config.Tokens(i).Delimiters = New Char(512) {}
-			Helpers.Config.Tokens(i).Quotes = New Char(512) {}
+			Helpers.Config.Models(i).ViewerFile = New Char(512) {}
+			Helpers.Config.Models(i).SecondaryViewerFile = New Char(512) {}
 		Next
-		Helpers.Config.Buffers = New Helpers.CharBuffer(6) {}
+		Helpers.Config.StageTemperatureUnits = New Helpers.CharBuffer(6) {}
 		Dim j As Integer
 		For j = 0 To 6
-			Helpers.Config.Buffers(j).Data = New Char(512) {}
+			Helpers.Config.StageTemperatureUnits(j).Data = New Char(512) {}
 		Next
-		Helpers.Config.Points = New Helpers.FloatPair(6) {}
-		Helpers.Config.Values = New Double(50) {}
-		Helpers.Config.Indexes = New Integer(50) {}
-		Helpers.Config.Enabled = New Boolean(50) {}
-		Helpers.Config.Selected = New Boolean(50) {}
-		Helpers.Config.Counts = New Integer(50) {}
-		Helpers.Config.Flags = New Boolean(50) {}
-		Helpers.Config.Weights = New Single(50) {}
-		Helpers.Config.Separators = New Char(10) {}
-		Helpers.Config.Terminators = New Char(10) {}
-		Helpers.Config.Suffix = New Char(10) {}
-		Helpers.Config.Prefix = New Char(10) {}
-		Helpers.Config.Codes = New Char(10) {}
+		Helpers.Config.StageTemperatures = New Helpers.FloatPair(6) {}
+		Helpers.Config.TotalFlow = New Double(50) {}
+		Helpers.Config.CoveredPoints = New Integer(50) {}
+		Helpers.Config.StepDownSuction = New Boolean(50) {}
+		Helpers.Config.IgnoreSafeSpeed = New Boolean(50) {}
+		Helpers.Config.FixedLoadStep = New Integer(50) {}
+		Helpers.Config.ModelEvaluated = New Boolean(50) {}
+		Helpers.Config.LowestSuction = New Single(50) {}
+		Helpers.Config.SuctionPressureUnit = New Char(10) {}
+		Helpers.Config.DischargePressureUnit = New Char(10) {}
+		Helpers.Config.AmbientTemperatureUnit = New Char(10) {}
+		Helpers.Config.PressureDifferenceUnit = New Char(10) {}
+		Helpers.Config.FlowUnit = New Char(10) {}
 	End Sub
 
 	Private Sub OpenWebsite(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox1.Click
@@ -381,17 +381,17 @@ Partial Public Class MainForm
 
 	''' <summary>
 	''' m is the 1-based model number, and its grid row is m - 1. Only a load step above the
-	''' kernel's count is rejected. -1 always passes, and so does any value when GCTypeWarning is
-	''' set.
+	''' kernel's count is rejected. -1 always passes, and so does any value in special
+	''' mode.
 	''' </summary>
 	Private Function IsLoadStepValid(ByVal m As Integer) As Boolean
 		Dim c As New NORLETEC_Message_Box.NORLETECMsgBox
 
-		If Helpers.Config.IsValid = True Then
+		If Helpers.Config.SpecialMode = True Then
 			IsLoadStepValid = True
-		ElseIf Helpers.Config.Counts(m) = -1 Then
+		ElseIf Helpers.Config.FixedLoadStep(m) = -1 Then
 			IsLoadStepValid = True
-		ElseIf Helpers.Config.Counts(m) > FirstKernel.NumberOfLoadSteps Then
+		ElseIf Helpers.Config.FixedLoadStep(m) > FirstKernel.NumberOfLoadSteps Then
 			c.Display(Helpers._resources.GetString("sBadFixedLS") & vbCrLf & vbCrLf & Grid1(6, m - 1).Value, MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"), "", Nothing, Nothing)
 			IsLoadStepValid = False
 		Else

@@ -27,7 +27,7 @@ Partial Public Class MainForm
         Dim aciMsgBox As New NORLETECMsgBox
         Dim fileName As String
         Dim fileLoaded As Boolean = False
-        fileName = New String(CType(Trim(Helpers.Config.Tokens(unitIndex).Quotes), Char())) ' file to load
+        fileName = New String(CType(Trim(Helpers.Config.Models(unitIndex).SecondaryViewerFile), Char())) ' file to load
         Dim index As Integer
         Dim coUnitConvert As UnitConversion.UnitConvert
         Dim baseWarning As String = ""
@@ -80,18 +80,18 @@ Partial Public Class MainForm
                 If checkBaseConditions Then
 
                     ' Same 0.25 psia tolerance as the primary load.
-                    If Math.Abs(Helpers.Config.Height - SecondKernel.ACI_FrameBasePressAbsForFlow) > 0.25 Then
-                        fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.ACI_FrameBasePressAbsForFlow), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Height), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
+                    If Math.Abs(Helpers.Config.BasePressure - SecondKernel.ACI_FrameBasePressAbsForFlow) > 0.25 Then
+                        fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.ACI_FrameBasePressAbsForFlow), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.BasePressure), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
                         baseWarning &= "WARNING: Viewer file Pressure base condition does NOT match the Pressure base condition set in this program. "
                         baseWarning &= "This program uses the Common base conditions in the 'Define Models' window for all models. "
-                        baseWarning &= "Viewer file Base Pressure: " & Format(fileValue, "#####0.00") & " " & Helpers.Config.Label & ", Common Base Pressure: " & Format(commonValue, "#####0.00") & " " & Helpers.Config.Label & vbNewLine
+                        baseWarning &= "Viewer file Base Pressure: " & Format(fileValue, "#####0.00") & " " & Helpers.Config.PressureUnit & ", Common Base Pressure: " & Format(commonValue, "#####0.00") & " " & Helpers.Config.PressureUnit & vbNewLine
                         baseWarning &= "File:" & vbNewLine & SecondKernel.eRCMViewerFilename & vbNewLine & vbNewLine
                     End If
 
-                    If Math.Abs(Helpers.Config.Depth - (SecondKernel.ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
+                    If Math.Abs(Helpers.Config.BaseTemperature - (SecondKernel.ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
                         fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.ACI_FrameBaseTempRForFlow - 459.67), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Depth), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.BaseTemperature), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
                         baseWarning &= "WARNING: Viewer file Temperature base condition does NOT match the Temperature base condition set in this program. "
                         baseWarning &= "This program uses the Common base conditions in the 'Define Models' window for all models. "
                         baseWarning &= "Viewer file Base Temperature: " & Format(fileValue, "####0.00") & " " & UnitConvert9.DisplayUnit & ", Common Base Temperature: " & Format(commonValue, "####0.00") & " " & UnitConvert9.DisplayUnit & vbNewLine
@@ -106,23 +106,23 @@ Partial Public Class MainForm
                         baseMsgBox.Display(baseWarning, MsgBoxStyle.OkOnly, "eRCM Unit Staging", "", Helpers._resources.GetString("sOk"), "", Nothing, Nothing)
                         lblBaseConditions.Visible = True
                     End If
-                    If Math.Abs(Helpers.Config.Width - SecondKernel.AtmPress) > 0.25 Then
-                        fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.AtmPress), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Width), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
+                    If Math.Abs(Helpers.Config.AtmPressure - SecondKernel.AtmPress) > 0.25 Then
+                        fileValue = CSng(UnitConvert23.Convert(CSng(SecondKernel.AtmPress), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.AtmPressure), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
                         atmWarning &= "WARNING: Viewer file Atmospheric Pressure does NOT match the Atmospheric Pressure set in this program. "
                         atmWarning &= "Although not required, it is recommended that all units use the same Atmospheric Pressure. "
-                        atmWarning &= "Viewer file Atmospheric Pressure: " & Format(fileValue, "####0.00") & " " & Helpers.Config.Label & ", Common Atmospheric Pressure: " & Format(commonValue, "####0.00") & " " & Helpers.Config.Label & vbNewLine
+                        atmWarning &= "Viewer file Atmospheric Pressure: " & Format(fileValue, "####0.00") & " " & Helpers.Config.PressureUnit & ", Common Atmospheric Pressure: " & Format(commonValue, "####0.00") & " " & Helpers.Config.PressureUnit & vbNewLine
                         atmWarning &= "File:" & vbNewLine & SecondKernel.eRCMViewerFilename & vbNewLine & vbNewLine
                         atmWarning &= "Would you like to use the Common Atmospheric Pressure (Yes) for this model?"
                         Dim atmMsgBox As New NORLETECMsgBox
                         If atmMsgBox.Display(atmWarning, MsgBoxStyle.YesNo, "eRCM Unit Staging", "Yes", "No", "", Nothing, Nothing) = MsgBoxResult.Yes Then
-                            SecondKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.Width))
+                            SecondKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.AtmPressure))
                         End If
                     End If
                 End If
                 ' As in the primary load, the common base conditions are applied regardless of the
                 ' warning.
-                SecondKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.Height), CDbl(Helpers.Config.Depth))
+                SecondKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.BasePressure), CDbl(Helpers.Config.BaseTemperature))
                 ' change ambient temperature to 60 degF
                 SecondKernel.ACI_ChangeAmbientTempF(60)
                 SecondKernel.ACI_ChangeSpeed(SecondKernel.RangeInfo(1, 6))
@@ -155,7 +155,7 @@ Partial Public Class MainForm
         Dim aciMsgBox As New NORLETECMsgBox
         Dim fileName As String
         Dim fileLoaded As Boolean = False
-        fileName = New String(CType(Trim(Helpers.Config.Tokens(unitIndex).Delimiters), Char())) ' file to load
+        fileName = New String(CType(Trim(Helpers.Config.Models(unitIndex).ViewerFile), Char())) ' file to load
         Dim index As Integer
         Dim coUnitConvert As UnitConversion.UnitConvert
         Dim baseWarning As String = ""
@@ -221,21 +221,21 @@ Partial Public Class MainForm
 
                     ' Both values are in psia and a gap over 0.25 psia warns. For example, 14.73
                     ' against 14.696 (0.034) passes, but 14.73 against 15.025 (0.295) does not.
-                    If Math.Abs(Helpers.Config.Height - FirstKernel.ACI_FrameBasePressAbsForFlow) > 0.25 Then
-                        fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.ACI_FrameBasePressAbsForFlow), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Height), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
+                    If Math.Abs(Helpers.Config.BasePressure - FirstKernel.ACI_FrameBasePressAbsForFlow) > 0.25 Then
+                        fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.ACI_FrameBasePressAbsForFlow), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.BasePressure), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
                         baseWarning &= "WARNING: Viewer file Pressure base condition does NOT match the Pressure base condition set in this program. "
                         baseWarning &= "This program uses the Common base conditions in the 'Define Models' window for all models. "
-                        baseWarning &= "Viewer file Base Pressure: " & Format(fileValue, "#####0.00") & " " & Helpers.Config.Label & ", Common Base Pressure: " & Format(commonValue, "#####0.00") & " " & Helpers.Config.Label & vbNewLine
+                        baseWarning &= "Viewer file Base Pressure: " & Format(fileValue, "#####0.00") & " " & Helpers.Config.PressureUnit & ", Common Base Pressure: " & Format(commonValue, "#####0.00") & " " & Helpers.Config.PressureUnit & vbNewLine
                         baseWarning &= "File:" & vbNewLine & FirstKernel.eRCMViewerFilename & vbNewLine & vbNewLine
                     End If
 
                     ' The file's base temperature is in degrees Rankine and the common one in deg
                     ' F, so 459.67 is subtracted first: 519.67 R becomes 60 deg F. Differences up
                     ' to 0.25 deg F pass.
-                    If Math.Abs(Helpers.Config.Depth - (FirstKernel.ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
+                    If Math.Abs(Helpers.Config.BaseTemperature - (FirstKernel.ACI_FrameBaseTempRForFlow - 459.67)) > 0.25 Then
                         fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.ACI_FrameBaseTempRForFlow - 459.67), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Depth), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.BaseTemperature), UnitConversion.UnitTypeEnum.TypeTemperature, "deg F", UnitConvert9.DisplayUnit))
                         baseWarning &= "WARNING: Viewer file Temperature base condition does NOT match the Temperature base condition set in this program. "
                         baseWarning &= "This program uses the Common base conditions in the 'Define Models' window for all models. "
                         baseWarning &= "Viewer file Base Temperature: " & Format(fileValue, "####0.00") & " " & UnitConvert9.DisplayUnit & ", Common Base Temperature: " & Format(commonValue, "####0.00") & " " & UnitConvert9.DisplayUnit & vbNewLine
@@ -256,24 +256,24 @@ Partial Public Class MainForm
                     ' Checked on its own, even when the base conditions match, and never added to
                     ' _accumulatedWarnings. Answering No leaves the file's own atmospheric
                     ' pressure in the kernel.
-                    If Math.Abs(Helpers.Config.Width - FirstKernel.AtmPress) > 0.25 Then
-                        fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.AtmPress), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
-                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.Width), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.Label))
+                    If Math.Abs(Helpers.Config.AtmPressure - FirstKernel.AtmPress) > 0.25 Then
+                        fileValue = CSng(UnitConvert23.Convert(CSng(FirstKernel.AtmPress), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
+                        commonValue = CSng(UnitConvert23.Convert(CSng(Helpers.Config.AtmPressure), UnitConversion.UnitTypeEnum.TypePressure, "psia", Helpers.Config.PressureUnit))
                         atmWarning &= "WARNING: Viewer file Atmospheric Pressure does NOT match the Atmospheric Pressure set in this program. "
                         atmWarning &= "Although not required, it is recommended that all units use the same Atmospheric Pressure. "
-                        atmWarning &= "Viewer file Atmospheric Pressure: " & Format(fileValue, "####0.00") & " " & Helpers.Config.Label & ", Common Atmospheric Pressure: " & Format(commonValue, "####0.00") & " " & Helpers.Config.Label & vbNewLine
+                        atmWarning &= "Viewer file Atmospheric Pressure: " & Format(fileValue, "####0.00") & " " & Helpers.Config.PressureUnit & ", Common Atmospheric Pressure: " & Format(commonValue, "####0.00") & " " & Helpers.Config.PressureUnit & vbNewLine
                         atmWarning &= "File:" & vbNewLine & FirstKernel.eRCMViewerFilename & vbNewLine & vbNewLine
                         atmWarning &= "Would you like to use the Common Atmospheric Pressure (Yes) for this model?"
                         Dim atmMsgBox As New NORLETECMsgBox
                         If atmMsgBox.Display(atmWarning, MsgBoxStyle.YesNo, "eRCM Unit Staging", "Yes", "No", "", Nothing, Nothing) = MsgBoxResult.Yes Then
-                            FirstKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.Width))
+                            FirstKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.AtmPressure))
                         End If
                     End If
                 End If
                 ' The common base conditions are applied whether or not a mismatch was checked or
                 ' found. The base warning only informs; atmospheric pressure is the one value the
                 ' user may choose to replace.
-                FirstKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.Height), CDbl(Helpers.Config.Depth))
+                FirstKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.BasePressure), CDbl(Helpers.Config.BaseTemperature))
                 ' change ambient temperature to 60 degF
                 FirstKernel.ACI_ChangeAmbientTempF(60)
                 ' Speed, operating conditions and the single-point calculation follow the base and
@@ -297,7 +297,7 @@ Partial Public Class MainForm
             End If
         End If
         If fileLoaded Then
-            fileName = New String(CType(Trim(Helpers.Config.Tokens(unitIndex).Quotes), Char()))
+            fileName = New String(CType(Trim(Helpers.Config.Models(unitIndex).SecondaryViewerFile), Char()))
             If fileName <> "" Then
                 ' Runs only when the primary file loaded and a secondary path is set. VB's And
                 ' does not short-circuit, so LoadSecondaryViewerFile is always called on this

@@ -85,8 +85,8 @@ Public Class EvaluationTests
                Dim steps As DataGridViewComboBoxCell.ObjectCollection = CType(main.Grid1(5, 1), DataGridViewComboBoxCell).Items
                Assert.Equal({"Load Steps", "Both pockets and valve unloader", "1"}, {steps(0), steps(4), CStr(CType(main.Grid1(5, 3), DataGridViewComboBoxCell).Items.Count)})
                With Helpers.Config
-                   Assert.Equal({14.5F, 14.73F, 59, 1}, {.Width, .Height, .Depth, If(.IsValid, 1, 0)})
-                   Assert.Equal(T1, New String(.Tokens(1).Quotes))
+                   Assert.Equal({14.5F, 14.73F, 59, 1}, {.AtmPressure, .BasePressure, .BaseTemperature, If(.SpecialMode, 1, 0)})
+                   Assert.Equal(T1, New String(.Models(1).SecondaryViewerFile))
                End With
            End Sub)
     End Sub

@@ -63,8 +63,8 @@ Public Class FileTests
             Dim main As MainForm = Start(), a As String = Viewer("a"), b As String = Viewer("b")
             main.Grid1(0, 0).Value = "Alpha"
             With Helpers.Config
-                .Tokens(1).Delimiters = a.ToCharArray() : .Tokens(2).Delimiters = b.ToCharArray() : .Tokens(1).Quotes = b.ToCharArray()
-                .Enabled(1) = True : .Weights(1) = 75 : .Selected(2) = True : .Counts(1) = 2 : .IsValid = True : .Width = 13.5F
+                .Models(1).ViewerFile = a.ToCharArray() : .Models(2).ViewerFile = b.ToCharArray() : .Models(1).SecondaryViewerFile = b.ToCharArray()
+                .StepDownSuction(1) = True : .LowestSuction(1) = 75 : .IgnoreSafeSpeed(2) = True : .FixedLoadStep(1) = 2 : .SpecialMode = True : .AtmPressure = 13.5F
             End With
             main.UnitConvert0.ReturnValue = 60 : main.UnitConvert8.ReturnValue = 70 : main.ComboBox1.SelectedIndex = 3
             main.mnuMetric.PerformClick()
@@ -77,7 +77,7 @@ Public Class FileTests
             Assert.Equal({"Model 2", True, b}, {main.Grid1(0, 1).Value, main.Grid1(3, 1).Value, main.Grid1(6, 1).Value})
             Assert.Equal({"barG", "° C"}, {main.UnitConvert0.DisplayUnit, main.UnitConvert8.DisplayUnit})
             Assert.Equal({60.0F, 70, 13.5F, 3}, {main.UnitConvert0.ReturnValue, main.UnitConvert8.ReturnValue, main.UnitConvert0.AtmPressure, main.ComboBox1.SelectedIndex})
-            Assert.Equal({True, b}, {Helpers.Config.IsValid, New String(Helpers.Config.Tokens(1).Quotes)})
+            Assert.Equal({True, b}, {Helpers.Config.SpecialMode, New String(Helpers.Config.Models(1).SecondaryViewerFile)})
             Assert.EndsWith(saved, main.Text)
             main.Close()
         End Sub)
@@ -215,8 +215,8 @@ Public Class FileTests
             main.mnuCopy.PerformClick()
             main.mnuPrint.PerformClick()
             Assert.Equal({"before", "", "0"}, {Clip.GetText(), String.Concat(messages), CStr(dialogs)})
-            Helpers.Config.Flags(1) = True ' model 1 evaluated
-            Helpers.Config.Tokens(1).Delimiters = "a.rvf".ToCharArray()
+            Helpers.Config.ModelEvaluated(1) = True ' model 1 evaluated
+            Helpers.Config.Models(1).ViewerFile = "a.rvf".ToCharArray()
             main.txtReport.Text = Space(120).Replace(" ", "Result line" & vbCrLf)
             main.mnuPrint.PerformClick()
             main.mnuCopy.PerformClick()
@@ -263,17 +263,17 @@ Public Class FileTests
         RunOnSta(Sub()
             Dim main As MainForm = Start()
             main.Grid1(0, 0).Value = "Alpha"
-            Helpers.Config.IsValid = True : Helpers.Config.Width = 13.5F
+            Helpers.Config.SpecialMode = True : Helpers.Config.AtmPressure = 13.5F
             Dim saved As String = Dialog(main.mnuSaveFileAs, "t.eef2"), bytes As Byte() = File.ReadAllBytes(saved)
             ' The last block: special mode (1 byte) and 50 empty secondary files (" ", 2 bytes each);
             ' the one before: 50 model names (length byte and text) and the atmospheric pressure.
             Dim names As Integer = Enumerable.Range(0, 50).Sum(Function(r) 1 + CStr(main.Grid1(0, r).Value).Length) + 4
             File.WriteAllBytes(saved, bytes.Take(bytes.Length - 101).ToArray())
             Dialog(main.mnuOpenFile, saved)
-            Assert.Equal({"Alpha", 13.5F, False}, {main.Grid1(0, 0).Value, main.UnitConvert0.AtmPressure, Helpers.Config.IsValid})
+            Assert.Equal({"Alpha", 13.5F, False}, {main.Grid1(0, 0).Value, main.UnitConvert0.AtmPressure, Helpers.Config.SpecialMode})
             File.WriteAllBytes(saved, bytes.Take(bytes.Length - 101 - names).ToArray())
             Dialog(main.mnuOpenFile, saved)
-            Assert.Equal({"Model 1", 14.7F, False}, {main.Grid1(0, 0).Value, main.UnitConvert0.AtmPressure, Helpers.Config.IsValid})
+            Assert.Equal({"Model 1", 14.7F, False}, {main.Grid1(0, 0).Value, main.UnitConvert0.AtmPressure, Helpers.Config.SpecialMode})
             bytes(1) = 65 ' "AORLETEC's eRCM Evaluator" after the length byte, for the header SaveFile writes
             File.WriteAllBytes(saved, bytes)
             AnswerFileDialog(saved)

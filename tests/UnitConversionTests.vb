@@ -58,13 +58,13 @@ Public Class UnitConversionTests
                      Assert.Equal("° C", main.UnitConvert19.DisplayUnit)
                      Assert.Equal("26.667", main.UnitConvert21.ActualText) ' 80 deg F
                      Assert.Equal("MMscmd", main.UnitConvert23.DisplayUnit)
-                     Assert.Equal(123.456F, Helpers.Config.Origin.X)
-                     Assert.Equal(99999.0F, Helpers.Config.Scale)
+                     Assert.Equal(123.456F, Helpers.Config.SuctionPressure.Minimum)
+                     Assert.Equal(99999.0F, Helpers.Config.MaxPressureDifference)
                      main.mnuEnglishUnits.PerformClick()
                      Assert.Equal("123.456", main.UnitConvert0.ActualText)
                      Assert.Equal("psi", main.lblPressDiffUnits.Text)
                      Assert.Equal("80.000", main.UnitConvert21.ActualText)
-                     Assert.Equal(123.456F, Helpers.Config.Origin.X)
+                     Assert.Equal(123.456F, Helpers.Config.SuctionPressure.Minimum)
                      Helpers._filePath = saved
                      main.mnuSaveFile.PerformClick()
                      CloseUnsaved(main)
@@ -133,7 +133,7 @@ Public Class UnitConversionTests
                                         End Sub)
                      Assert.Equal("kPaA", pairUnit)
                      Assert.Equal("101.35", shownBase) ' 14.7 psia
-                     Assert.Equal(13.053F, Helpers.Config.Width, 3)
+                     Assert.Equal(13.053F, Helpers.Config.AtmPressure, 3)
                      PickUnit(main.UnitConvert1, "psiA")
                      Assert.Equal("113.053", main.UnitConvert0.ActualText)
                      Assert.Equal("13.053", main.UnitConvert2.ActualText)
