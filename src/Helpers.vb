@@ -9,23 +9,13 @@ Module Helpers
     ''' </summary>
     Public Config As Configuration
 
-    Public _selectedIndex As Integer
     ''' <summary>
     ''' The base name must match the embedded resource's manifest name; a mismatch surfaces as
     ''' MissingManifestResourceException on the first lookup, not here.
     ''' </summary>
     Public _resources As New System.Resources.ResourceManager("eRCM_Evaluator.Translate", Reflection.Assembly.GetExecutingAssembly)
     Public _filePath As String
-    Public _fileName As String
-    Public _versionText As String
-    Public _lastValue As Object
-    Public _startTime As Date
-    Public _endTime As Date
-    Public _isEnabled As Boolean
-    Public _isDirty As Boolean
-    Public _rowCount As Integer
-    Public _columnCount As Integer
-    Public _atmPressure As Single
+    Public _fileFolder As String
 
     Public Structure FloatPair
         Dim Minimum As Single

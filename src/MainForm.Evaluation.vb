@@ -219,11 +219,11 @@ Partial Public Class MainForm
 
                 If .LowestSuction(modelIndex) > 0 Then
                     ' Floor for the Ps step-down. A positive per-model lowest Ps can lower it below
-                    ' the range's lowest Ps, but never below _scaleFactor. For example, lowest Ps 40,
-                    ' range minimum 50 and _scaleFactor 30 give Max(Min(40, 50), 30) = 40.
-                    minSuction = Max(Min(.LowestSuction(modelIndex), .SuctionPressure.Minimum), _scaleFactor)
-                Else 'Use either user input (in _scaleFactor...)
-                    minSuction = Max(.SuctionPressure.Minimum, _scaleFactor)
+                    ' the range's lowest Ps, but never below the file's. For example, lowest Ps 40,
+                    ' range minimum 50 and _modelMinSuction 30 give Max(Min(40, 50), 30) = 40.
+                    minSuction = Max(Min(.LowestSuction(modelIndex), .SuctionPressure.Minimum), _modelMinSuction)
+                Else 'Use either user input (in _modelMinSuction...)
+                    minSuction = Max(.SuctionPressure.Minimum, _modelMinSuction)
                 End If
 
                 Me.Cursor = Cursors.WaitCursor

@@ -26,10 +26,10 @@ Partial Public Class MainForm
         If Me.OpenFileDialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             ResetForm()
             _fileTitle = System.IO.Path.GetFileNameWithoutExtension(Me.OpenFileDialog.FileName)
-            ' _fileName gets the folder without its trailing backslash. For example,
+            ' _fileFolder gets the folder without its trailing backslash. For example,
             ' C:\data\run.eef gives C:\data, while _filePath keeps the full path.
             Dim separatorIndex As Integer = Me.OpenFileDialog.FileName.LastIndexOf(Path.DirectorySeparatorChar)
-            Helpers._fileName = Strings.Left(Me.OpenFileDialog.FileName, separatorIndex)
+            Helpers._fileFolder = Strings.Left(Me.OpenFileDialog.FileName, separatorIndex)
             Helpers._filePath = Me.OpenFileDialog.FileName
             AddRecentPlace()
             LoadFile()

@@ -140,7 +140,7 @@ Partial Public Class MainForm
         If SaveFileDialog.ShowDialog = DialogResult.OK Then
             NextPosition = SaveFileDialog.FileName.LastIndexOf(Path.DirectorySeparatorChar)
             ' This keeps the folder part only. For example, C:\a\b.eef2 gives C:\a.
-            Helpers._fileName = Strings.Left(SaveFileDialog.FileName, NextPosition)
+            Helpers._fileFolder = Strings.Left(SaveFileDialog.FileName, NextPosition)
             Helpers._filePath = SaveFileDialog.FileName
             AddRecentPlace()
             AddRecentFile()
@@ -169,7 +169,7 @@ Partial Public Class MainForm
             SaveFileDialog.FileName = ""
             If SaveFileDialog.ShowDialog() = DialogResult.OK Then
                 Dim nextposition As Integer = SaveFileDialog.FileName.LastIndexOf(Path.DirectorySeparatorChar)
-                Helpers._fileName = Strings.Left(SaveFileDialog.FileName, nextposition)
+                Helpers._fileFolder = Strings.Left(SaveFileDialog.FileName, nextposition)
                 Helpers._filePath = SaveFileDialog.FileName
                 AddRecentPlace()
                 AddRecentFile()
@@ -213,7 +213,7 @@ Partial Public Class MainForm
             Helpers._filePath = OpenFileDialog.FileName
             Dim s As String = OpenFileDialog.FileName
             Dim NextPosition As Integer = s.LastIndexOf(Path.DirectorySeparatorChar)
-            Helpers._fileName = Strings.Left(OpenFileDialog.FileName, NextPosition)
+            Helpers._fileFolder = Strings.Left(OpenFileDialog.FileName, NextPosition)
             LoadEvaluatorFile()
             AddRecentFile()
             AddRecentPlace()
@@ -238,9 +238,9 @@ Partial Public Class MainForm
 
     Private Sub RecalculateClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSetRanges.Click
         ' The flag stays set only for this call, so only this path updates the ranges group box.
-        _isEvaluating = True
+        _isSettingRanges = True
         ComputeRanges()
-        _isEvaluating = False
+        _isSettingRanges = False
     End Sub
 
 
@@ -359,7 +359,7 @@ Partial Public Class MainForm
             Ranges(3, 1) = Ranges(3, 1) * 100
             ' The group box is only written during a Recalculate click. Other callers get the
             ' ranges without touching the display.
-            If _isEvaluating Then
+            If _isSettingRanges Then
                 'set the ranges group box
                 For Index = 0 To 18 Step 2
                     Stage = Index \ 2

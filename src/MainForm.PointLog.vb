@@ -8,7 +8,7 @@ Partial Class MainForm
         Dim logpath As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\PressureFileLog.txt"
 
         ' Entries logged before the window is loaded are dropped, not queued.
-        If _isFormLoaded Then
+        If _isPointLogging Then
             Try
                 If Not System.IO.File.Exists(logpath) Then
                     ' File.Create leaves the file open; closing it releases the handle so the

@@ -57,15 +57,15 @@ Partial Public Class MainForm
     ''' A name already in the list is left where it is rather than moved to the top.
     ''' </summary>
     Private Sub AddRecentPlace()
-        If mnuPlaces1.Text = _fileName Then Exit Sub
-        If mnuPlaces2.Text = _fileName Then Exit Sub
-        If mnuPlaces3.Text = _fileName Then Exit Sub
-        If mnuPlaces4.Text = _fileName Then Exit Sub
-        If mnuPlaces5.Text = _fileName Then Exit Sub
-        If mnuPlaces6.Text = _fileName Then Exit Sub
-        If mnuPlaces7.Text = _fileName Then Exit Sub
-        If mnuPlaces8.Text = _fileName Then Exit Sub
-        If mnuPlaces9.Text = _fileName Then Exit Sub
+        If mnuPlaces1.Text = _fileFolder Then Exit Sub
+        If mnuPlaces2.Text = _fileFolder Then Exit Sub
+        If mnuPlaces3.Text = _fileFolder Then Exit Sub
+        If mnuPlaces4.Text = _fileFolder Then Exit Sub
+        If mnuPlaces5.Text = _fileFolder Then Exit Sub
+        If mnuPlaces6.Text = _fileFolder Then Exit Sub
+        If mnuPlaces7.Text = _fileFolder Then Exit Sub
+        If mnuPlaces8.Text = _fileFolder Then Exit Sub
+        If mnuPlaces9.Text = _fileFolder Then Exit Sub
         ' Shifts every entry down one slot and drops the ninth, then puts the new name first.
         mnuPlaces9.Text = mnuPlaces8.Text
         mnuPlaces8.Text = mnuPlaces7.Text
@@ -75,7 +75,7 @@ Partial Public Class MainForm
         mnuPlaces4.Text = mnuPlaces3.Text
         mnuPlaces3.Text = mnuPlaces2.Text
         mnuPlaces2.Text = mnuPlaces1.Text
-        mnuPlaces1.Text = _fileName
+        mnuPlaces1.Text = _fileFolder
         ' Relies on the first nine DropDownItems being mnuPlaces1 to mnuPlaces9 in that order.
         ' Empty slots are hidden.
         For counter As Integer = 0 To 8
@@ -174,7 +174,7 @@ Partial Public Class MainForm
         Dim DateKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
         DateKey.SetValue("LicenseAccept", "")
         DateKey.Close()
-        _isDirty = True
+        _skipSavePrompt = True
     End Sub
 
 
@@ -193,7 +193,7 @@ Partial Public Class MainForm
         ' The flags are set before the restart, which happens immediately after the language value
         ' is emptied.
         _dataChanged = False
-        _isDirty = True
+        _skipSavePrompt = True
         Dim DateKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
         DateKey.SetValue("Language", "")
         DateKey.Close()
@@ -393,7 +393,7 @@ Partial Public Class MainForm
             ComboBox1.SelectedIndex = -1
         End If
         _filePath = ""
-        _fileName = ""
+        _fileFolder = ""
         ' Clearing the tag makes ShowDefaultReport always rewrite the report text.
         txtReport.Tag = ""
         ShowDefaultReport()

@@ -53,28 +53,27 @@ Partial Public Class MainForm
     Private Sub PrintReportPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim numChars As Integer
         Dim numLines As Integer
-        ' _currentFilePath holds the report text here, not a path. MeasureString returns how many
-        ' characters fit inside the margins, and that count is cut off after drawing so the next
-        ' PrintPage call starts where this page ended. For example, a 5000-character report with
-        ' 3200 fitting leaves 1800 for page two. Printing empties the text, so BuildReport must
-        ' run again before each print.
+        ' MeasureString returns how many characters fit inside the margins, and that count is cut
+        ' off after drawing so the next PrintPage call starts where this page ended. For example, a
+        ' 5000-character report with 3200 fitting leaves 1800 for page two. Printing empties the
+        ' text, so BuildReport must run again before each print.
         Using reportFont As New Font("Courier New", 10)
-            e.Graphics.MeasureString(_currentFilePath, reportFont, e.MarginBounds.Size, StringFormat.GenericTypographic, numChars, numLines)
-            e.Graphics.DrawString(_currentFilePath, reportFont, Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
+            e.Graphics.MeasureString(_reportText, reportFont, e.MarginBounds.Size, StringFormat.GenericTypographic, numChars, numLines)
+            e.Graphics.DrawString(_reportText, reportFont, Brushes.Black, e.MarginBounds, StringFormat.GenericTypographic)
         End Using
-        _currentFilePath = _currentFilePath.Substring(numChars)
+        _reportText = _reportText.Substring(numChars)
         ' Pages keep coming until the text is used up. Text that is empty from the start still
         ' prints one blank page, which is why PrintReport checks for text first.
-        e.HasMorePages = _currentFilePath.Length > 0
+        e.HasMorePages = _reportText.Length > 0
 
     End Sub
 
     ''' <summary>
-    ''' Puts the full report into _currentFilePath. If no model among 1 to 50 was evaluated, it
+    ''' Puts the full report into _reportText. If no model among 1 to 50 was evaluated, it
     ''' stays empty, and the print and copy handlers read that as nothing to output.
     ''' </summary>
     Private Sub BuildReport()
-        _currentFilePath = ""
+        _reportText = ""
         Dim lbl As Label
         Dim uc As UnitConversion.UnitConvert
         Dim Report As String
@@ -134,7 +133,7 @@ Partial Public Class MainForm
             Report &= "===========================================================" & vbCrLf
             TempStr = txtReport.Text
             Report &= TempStr
-            _currentFilePath = Report
+            _reportText = Report
         End If
     End Sub
 
@@ -143,7 +142,7 @@ Partial Public Class MainForm
 
         ' The report is rebuilt because an earlier print used up the text.
         BuildReport()
-        If _currentFilePath <> "" Then
+        If _reportText <> "" Then
             If PrintDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 PrintDocument1.Print()
             End If
@@ -163,8 +162,8 @@ Partial Public Class MainForm
 
         BuildReport()
         ' The report is only copied when it has text.
-        If _currentFilePath.Length > 1 Then
-            System.Windows.Forms.Clipboard.SetText(_currentFilePath)
+        If _reportText.Length > 1 Then
+            System.Windows.Forms.Clipboard.SetText(_reportText)
             NORLETECMsgBox1.Display(_resources.GetString("sReportCopied"), MsgBoxStyle.OkOnly, _resources.GetString("sMsgBoxTitle"), "", _resources.GetString("sOk"), "", Nothing, Nothing)
         End If
     End Sub
@@ -172,23 +171,23 @@ Partial Public Class MainForm
     Private Sub InitializeRow(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuResetRow.Click
         'Reset selected model to default values.
 
-        Grid1.Item(0, _rowCount).Value = "Model " & _rowCount + 1
-        Grid1.Item(1, _rowCount).Value = False
-        Config.StepDownSuction(_rowCount + 1) = False
-        Grid1.Item(2, _rowCount).Value = ""
-        Grid1.Item(2, _rowCount).Style.BackColor = Color.LightGray
-        Config.LowestSuction(_rowCount + 1) = 0
-        Grid1.Item(3, _rowCount).Value = False
-        Config.IgnoreSafeSpeed(_rowCount + 1) = False
-        Grid1.Item(4, _rowCount).Value = False
-        Dim Combo2 As DataGridViewComboBoxCell = Grid1.Item(5, _rowCount)
+        Grid1.Item(0, _clickedRow).Value = "Model " & _clickedRow + 1
+        Grid1.Item(1, _clickedRow).Value = False
+        Config.StepDownSuction(_clickedRow + 1) = False
+        Grid1.Item(2, _clickedRow).Value = ""
+        Grid1.Item(2, _clickedRow).Style.BackColor = Color.LightGray
+        Config.LowestSuction(_clickedRow + 1) = 0
+        Grid1.Item(3, _clickedRow).Value = False
+        Config.IgnoreSafeSpeed(_clickedRow + 1) = False
+        Grid1.Item(4, _clickedRow).Value = False
+        Dim Combo2 As DataGridViewComboBoxCell = Grid1.Item(5, _clickedRow)
         If Combo2.Items.Count > 0 Then Combo2.Value = Combo2.Items.Item(0)
-        Grid1.Item(5, _rowCount).Style.BackColor = Color.LightGray
+        Grid1.Item(5, _clickedRow).Style.BackColor = Color.LightGray
 
         ' -1 means no combo selection is stored for this model.
-        Config.FixedLoadStep(_rowCount + 1) = -1
-        Grid1.Item(6, _rowCount).Value = ""
-        Config.Models(_rowCount + 1).ViewerFile = ""
+        Config.FixedLoadStep(_clickedRow + 1) = -1
+        Grid1.Item(6, _clickedRow).Value = ""
+        Config.Models(_clickedRow + 1).ViewerFile = ""
     End Sub
 
     Private Sub CollapseGridFromMenu(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCollapseGrid.Click
@@ -211,7 +210,7 @@ Partial Public Class MainForm
         If e.RowIndex >= 0 Then
             ' Remembers the row under the mouse for the context-menu actions. Header clicks give
             ' -1 and are ignored.
-            _rowCount = e.RowIndex
+            _clickedRow = e.RowIndex
         End If
     End Sub
 
@@ -236,10 +235,9 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub ToggleFileLogging(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Label11.DoubleClick
-        ' _isFormLoaded is used here as the pressure file logging switch, toggled by
-        ' double-clicking Label11.
-        _isFormLoaded = Not _isFormLoaded
-        MsgBox("Pressure File logging: " & CStr(_isFormLoaded))
+        ' The pressure file logging switch is toggled by double-clicking Label11.
+        _isPointLogging = Not _isPointLogging
+        MsgBox("Pressure File logging: " & CStr(_isPointLogging))
     End Sub
 
     Private Sub UpdateRowEditState(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)

@@ -17,9 +17,9 @@ Partial Public Class MainForm
     ''' Runs on every close request, whether from the Exit menu or the window's close box.
     ''' </summary>
     Private Overloads Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' When _isDirty is set, the save prompt is skipped: the other forms are closed, both
-        ' recent lists are saved and the close goes ahead.
-        If _isDirty Then
+        ' When the program closes to install an update or to restart, the save prompt is skipped:
+        ' the other forms are closed, both recent lists are saved and the close goes ahead.
+        If _skipSavePrompt Then
             ' The loop counts down because each Close removes a form from OpenForms; counting up
             ' would skip forms. It stops at index 1, so the form at index 0 is not closed here.
             For LoopCount1 As Integer = Application.OpenForms.Count - 1 To 1 Step -1
@@ -62,7 +62,7 @@ Partial Public Class MainForm
 
     Private Sub OnCollapseGridClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCollapseGrid.Click
         'Resize edit location grid
-        Grid1.Height = _selectedIndex
+        Grid1.Height = _gridHeight
         cmdCollapseGrid.Visible = False
     End Sub
 

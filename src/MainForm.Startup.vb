@@ -11,7 +11,7 @@ Partial Public Class MainForm
 		' When the updater is closing the app to install, the whole load is skipped. No kernels,
 		' grid rows, dialogs or command-line file are set up.
 		If AutomaticUpdater1.ClosingForInstall Then
-			_isDirty = True
+			_skipSavePrompt = True
 			Exit Sub
 		End If
 		_isLoading = True
@@ -25,9 +25,9 @@ Partial Public Class MainForm
 		SecondKernel = New eRCM_Kernel.eRCM_KernelControl
 		SecondKernel.NORLETEC_Only(17.58177)
 		SecondKernel.NORLETEC_SetPinRevUserDegree(10)
-		' _selectedIndex holds the grid's designed height, not a row index. The collapse handlers
-		' restore the grid to this height, and the expand handler compares against it.
-		_selectedIndex = Grid1.Height
+		' The collapse handlers restore the grid to its designed height, and the expand handler
+		' compares against it.
+		_gridHeight = Grid1.Height
 		UnitConvert0.Select()
 		MaximizeBox = False
 		FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
@@ -129,10 +129,10 @@ Partial Public Class MainForm
 					' The extension comparison ignores case.
 					If String.Equals(Path.GetExtension(fileName).ToLower(), extension.ToLower()) Then
 						ResetForm()
-						' _fileName gets the folder without its trailing backslash, and _filePath
+						' _fileFolder gets the folder without its trailing backslash, and _filePath
 						' gets the full path. Example: "C:\Data\a.eef2" gives "C:\Data".
 						pos = fileName.LastIndexOf(Path.DirectorySeparatorChar)
-						Helpers._fileName = Strings.Left(fileName, pos)
+						Helpers._fileFolder = Strings.Left(fileName, pos)
 						Helpers._filePath = fileName
 						LoadEvaluatorFile()
 						AddRecentFile()
@@ -331,12 +331,12 @@ Partial Public Class MainForm
 	Private Sub RestoreGridHeight(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.Leave
 		' Focus changes during load must not resize the grid.
 		If _isLoading = True Then Exit Sub
-		Grid1.Height = _selectedIndex
+		Grid1.Height = _gridHeight
 		cmdCollapseGrid.Visible = False
 	End Sub
 
 	Private Sub CollapseGridOnCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles Grid1.ColumnHeaderMouseDoubleClick
-		Grid1.Height = _selectedIndex
+		Grid1.Height = _gridHeight
 		cmdCollapseGrid.Visible = False
 	End Sub
 
@@ -346,14 +346,14 @@ Partial Public Class MainForm
 	End Sub
 
 	Private Sub CollapseGridOnMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-		Grid1.Height = _selectedIndex
+		Grid1.Height = _gridHeight
 		cmdCollapseGrid.Visible = False
 	End Sub
 
 	Private Sub ExpandGridOnCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles Grid1.CellMouseClick
 		' The grid grows by the report box height only while it is at or below its stored height,
 		' so repeated clicks do not keep enlarging it.
-		If Grid1.Height <= _selectedIndex Then
+		If Grid1.Height <= _gridHeight Then
 			cmdCollapseGrid.Visible = True
 			Grid1.Height = Grid1.Height + txtReport.Height
 		End If

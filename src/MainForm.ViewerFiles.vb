@@ -75,7 +75,7 @@ Partial Public Class MainForm
                 Next
 
                 ' Overwrites the value set by the primary load of the same unit.
-                _scaleFactor = SecondKernel.RangeInfo(1, 1)
+                _modelMinSuction = SecondKernel.RangeInfo(1, 1)
                 ' check if base conditions are different
                 If checkBaseConditions Then
 
@@ -215,7 +215,7 @@ Partial Public Class MainForm
                 ' Overwritten by every load, so after a primary plus secondary load it holds the
                 ' secondary file's value. It is the same RangeInfo(1, 1) later passed as the
                 ' second operating-condition argument.
-                _scaleFactor = FirstKernel.RangeInfo(1, 1)
+                _modelMinSuction = FirstKernel.RangeInfo(1, 1)
                 ' check if base conditions are different
                 If checkBaseConditions Then
 
@@ -310,11 +310,11 @@ Partial Public Class MainForm
 #End Region
 
     ''' <summary>
-    ''' _isEvaluating is raised for the duration of ComputeRanges.
+    ''' _isSettingRanges is raised for the duration of ComputeRanges.
     ''' </summary>
     Private Sub HandleRefreshRequest(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAutoSetRanges.Click
-        _isEvaluating = True
+        _isSettingRanges = True
         ComputeRanges()
-        _isEvaluating = False
+        _isSettingRanges = False
     End Sub
 End Class

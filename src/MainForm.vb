@@ -13,8 +13,8 @@ Partial Public Class MainForm
     ''' explicitly set.
     ''' </summary>
     Private _isLoading As Boolean
-    Private _selectedIndex As Integer
-    Private _isDirty As Boolean
+    Private _gridHeight As Integer
+    Private _skipSavePrompt As Boolean
     Private _dataChanged As Boolean
     ''' <summary>
     ''' Nothing until created, so any use before assignment throws.
@@ -24,11 +24,10 @@ Partial Public Class MainForm
     ''' Nothing until a path is assigned. String.IsNullOrEmpty, or a VB = "" comparison, covers
     ''' both Nothing and an empty path.
     ''' </summary>
-    Private _currentFilePath As String
-    Private _isUnitChanging As Boolean
+    Private _reportText As String
     Private _fileTitle As String
-    Private _rowCount As Integer
-    Private _isEvaluating As Boolean
+    Private _clickedRow As Integer
+    Private _isSettingRanges As Boolean
     ''' <summary>
     ''' Starts as Nothing. Concatenation with &amp; treats it as empty, but calling a member on
     ''' it before anything is assigned throws.
@@ -41,12 +40,12 @@ Partial Public Class MainForm
     ''' </summary>
     Public FirstKernel As eRCM_Kernel.eRCM_KernelControl
     Public SecondKernel As eRCM_Kernel.eRCM_KernelControl
-    Private _isFormLoaded As Boolean
+    Private _isPointLogging As Boolean
     ''' <summary>
     ''' Starts at 0. A Single division by it before it is assigned gives infinity or NaN rather
     ''' than an exception.
     ''' </summary>
-    Private _scaleFactor As Single
+    Private _modelMinSuction As Single
     Private _components As System.ComponentModel.IContainer
     Friend WithEvents UnitConverter2 As UnitConversion.UnitConvert
     Friend WithEvents InfoLabel16 As Label

@@ -226,7 +226,7 @@ Public Class FileTests
             Assert.Contains(vbCrLf & "Model-Model 1: a.rvf" & vbCrLf, copied)
             Assert.EndsWith(vbCrLf & "Results:" & vbCrLf & StrDup(59, "="c) & vbCrLf & main.txtReport.Text, copied)
             ' PrintReportPage's pages on a letter page, raised through PrintDocument1 (Mono prints only to an installed printer).
-            Dim report As FieldInfo = GetType(MainForm).GetField("_currentFilePath", Hidden), e As PrintPageEventArgs
+            Dim report As FieldInfo = GetType(MainForm).GetField("_reportText", Hidden), e As PrintPageEventArgs
             Using g As Drawing.Graphics = Drawing.Graphics.FromImage(New Drawing.Bitmap(850, 1100))
                 Do
                     Dim before As String = CStr(report.GetValue(main))
@@ -301,7 +301,7 @@ Public Class FileTests
             Dim main As MainForm = Start(False)
             Assert.Equal({"/a", "/b"}, Shown(main.mnuRecentFiles))
             For Each name As String In Enumerable.Range(1, 10).Select(Function(i) "/f" & i).Concat({"/f4"})
-                Helpers._filePath = name & ".eef2" : Helpers._fileName = name
+                Helpers._filePath = name & ".eef2" : Helpers._fileFolder = name
                 GetType(MainForm).GetMethod("AddRecentFile", Hidden).Invoke(main, Nothing)
                 GetType(MainForm).GetMethod("AddRecentPlace", Hidden).Invoke(main, Nothing)
             Next
