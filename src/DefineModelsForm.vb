@@ -106,7 +106,6 @@ Public Class DefineModelsForm
     Private Sub Grid1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles Grid1.DragDrop
         Dim j As Integer, i As Integer
         Dim FirstOpenRow As Integer
-        Dim myMsg As New NORLETEC_Message_Box.NORLETECMsgBox()
         Grid1.EndEdit()
         'Get the co-ordinates of row/column where item is dropped
         'Translate from screen to client coordinates

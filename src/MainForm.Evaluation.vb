@@ -39,7 +39,6 @@ Partial Public Class MainForm
         Dim secondLoadStep As Single
         Dim secondBhpLimit As Single
 
-        Dim runTimer As New Stopwatch
         Dim totalRuns As Single
         Dim runCounter As Single
         Dim failureLog As String
@@ -71,7 +70,7 @@ Partial Public Class MainForm
             If Grid1.Item(4, index).Value = True Then
                 If CType(Grid1.Item(5, index), DataGridViewComboBoxCell).Value = "Load Steps" Then
                     'No fixed load defined... Do not run model
-                    dialogBox.Display("No Fixed Load Step defined for model " & Grid1.Item(0, index).Value, 0, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
+                    dialogBox.Display("No Fixed Load Step defined for model " & Grid1.Item(0, index).Value, MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
                     Exit Sub
                 End If
             End If
@@ -79,7 +78,7 @@ Partial Public Class MainForm
 
         'Check to see if txt file exists
         If chkUseTextFilePoints.Checked AndAlso File.Exists(OpenTextFileDialog.FileName) = False Then
-            dialogBox.Display("Text file doesn't exist.", 0, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
+            dialogBox.Display("Text file doesn't exist.", MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
             Exit Sub
         End If
 
@@ -155,7 +154,7 @@ Partial Public Class MainForm
                     ' After filtering, pointCount always equals the list lengths. The per-model
                     ' index into the lists therefore never runs past the end.
                     If pointCount = 0 Then
-                        dialogBox.Display("No points were valid in text file!", 0, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
+                        dialogBox.Display("No points were valid in text file!", MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
                         txtReport.Text = "No valid points."
                         Me.Cursor = Cursors.Default
                         Label14.Visible = False
@@ -165,7 +164,7 @@ Partial Public Class MainForm
                         Exit Sub
                     End If
                 Catch ex As Exception
-                    dialogBox.Display("Failed to read text file: " & ex.Message, 0, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
+                    dialogBox.Display("Failed to read text file: " & ex.Message, MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
                     txtReport.Text = "Failed to read text file."
                     Me.Cursor = Cursors.Default
                     Label14.Visible = False
@@ -628,7 +627,7 @@ Partial Public Class MainForm
             ' Compares coverage summed over all models with 60% of the combo box count, even in
             ' file mode. A count of 500 warns below 300.
             If coveredPoints < (ParseSingle(ComboBox1.Text) * 0.6) Then
-                dialogBox.Display("Map coverage is less than 60%. Consider narrowing ranges. Keep torque range between 90% and 100%.", 0, "Contoso eRCM Evaluator", "", Helpers._resources.GetString("sOk"))
+                dialogBox.Display("Map coverage is less than 60%. Consider narrowing ranges. Keep torque range between 90% and 100%.", MsgBoxStyle.OkOnly, "Contoso eRCM Evaluator", "", Helpers._resources.GetString("sOk"))
             End If
 
         End With

@@ -32,11 +32,11 @@ Partial Public Class MainForm
             Helpers._fileFolder = Strings.Left(Me.OpenFileDialog.FileName, separatorIndex)
             Helpers._filePath = Me.OpenFileDialog.FileName
             AddRecentPlace()
-            LoadFile()
+            LoadLegacyFile()
             AddRecentFile()
 
-            ' Only a return of 6 opens Save As. Any other answer leaves the imported data unsaved.
-            If promptBox.Display(Helpers._resources.GetString("sLegacyImport"), 4, Helpers._resources.GetString("sMsgBoxTitle"), Helpers._resources.GetString("sYes"), Helpers._resources.GetString("sNo"), "", Nothing, Nothing) = 6 Then
+            ' Only Yes opens Save As. Any other answer leaves the imported data unsaved.
+            If promptBox.Display(Helpers._resources.GetString("sLegacyImport"), MsgBoxStyle.YesNo, Helpers._resources.GetString("sMsgBoxTitle"), Helpers._resources.GetString("sYes"), Helpers._resources.GetString("sNo"), "", Nothing, Nothing) = MsgBoxResult.Yes Then
                 mnuSaveFileAs.PerformClick()
             End If
         End If
@@ -79,7 +79,6 @@ Partial Public Class MainForm
         'Open a previously saved evaluator file
         'If it is a legacy file use OnOpenLegacyFileClick instead
         Dim promptBox As New NORLETEC_Message_Box.NORLETECMsgBox
-        Dim letter(19) As Char
         Dim value As String
         ' Every exit path below resets this flag. An early exit that misses it would leave the
         ' form in loading mode.
@@ -91,7 +90,7 @@ Partial Public Class MainForm
         ' resets the form and clears both flags, and RefreshGrid is skipped.
         Try
             If IsEvaluatorFile(Helpers._filePath) = False Then
-                promptBox.Display(Helpers._resources.GetString("sFileFindError"), 0, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
+                promptBox.Display(Helpers._resources.GetString("sFileFindError"), MsgBoxStyle.OkOnly, Helpers._resources.GetString("sMsgBoxTitle"), "", Helpers._resources.GetString("sOk"))
                 _isLoading = False
                 Exit Sub
             End If
@@ -264,15 +263,15 @@ Partial Public Class MainForm
         _isLoading = False
     End Sub
 
-    Private Sub PopulateLoadSteps(ByVal tokenIndex As Integer)
+    Private Sub PopulateLoadSteps(ByVal modelIndex As Integer)
         'Adds the load step lists to the combobox
         Dim stepIndex As Integer
 
 
-        With Helpers.Config.Models(tokenIndex)
+        With Helpers.Config.Models(modelIndex)
             ' Item 0 is a placeholder, so load step n sits at Items(n). RefreshGrid uses FixedLoadStep
             ' directly as that item index.
-            Dim cell As DataGridViewComboBoxCell = Grid1(5, tokenIndex - 1)
+            Dim cell As DataGridViewComboBoxCell = Grid1(5, modelIndex - 1)
             cell.Items.Clear()
             cell.Items.Add("Load Steps")
 
@@ -380,7 +379,6 @@ Partial Public Class MainForm
         'or SHIFT INSERT work but maybe they would as soon as the datatype is validated.
 
         If e.KeyChar <> ChrW(Keys.Back) AndAlso e.KeyChar <> ChrW(Keys.Escape) AndAlso Not (Grid1.CurrentCell.ColumnIndex = 0 Or Grid1.CurrentCell.ColumnIndex = 6) Then
-            Dim textLength As Int16 = Len(Grid1.EditingControl.Text)
             Select Case e.KeyChar
                 ' Backspace and Escape are handled above, and columns 0 and 6 take any key.
                 Case ChrW(48) To ChrW(57) 'Number keys

@@ -236,7 +236,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub RecalculateClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSetRanges.Click
+    Private Sub SetRangesClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuSetRanges.Click
         ' The flag stays set only for this call, so only this path updates the ranges group box.
         _isSettingRanges = True
         ComputeRanges()
@@ -357,7 +357,7 @@ Partial Public Class MainForm
             ' 0.95 becomes 95.
             Ranges(3, 0) = Ranges(3, 0) * 100
             Ranges(3, 1) = Ranges(3, 1) * 100
-            ' The group box is only written during a Recalculate click. Other callers get the
+            ' The group box is only written when the ranges are set from the models. Other callers get the
             ' ranges without touching the display.
             If _isSettingRanges Then
                 'set the ranges group box

@@ -29,7 +29,7 @@ Partial Class MainForm
     ''' Runs CollapseGridOnMouseClick when the mnu control is double-clicked, passing the sender
     ''' through unchanged.
     ''' </summary>
-    Private Sub HandleMouseEvent(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu.DoubleClick
+    Private Sub CollapseGridOnMenuDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu.DoubleClick
         ' The cast requires the event to carry MouseEventArgs; if a plain EventArgs arrives, CType
         ' throws InvalidCastException and the grid is not collapsed.
         CollapseGridOnMouseClick(sender, CType(e, System.Windows.Forms.MouseEventArgs))

@@ -6,7 +6,7 @@ Imports System.IO
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub LoadFile()
+    Private Sub LoadLegacyFile()
         Dim i As Integer
         Dim line As String
         _isLoading = True
@@ -130,7 +130,7 @@ Partial Public Class MainForm
                         Else ' Initialize as if no file exists
                             For i = 1 To 10
                                 .StepDownSuction(i) = False
-                                ' A load step of -1 marks a row with no fixed load step. RefreshGrid2
+                                ' A load step of -1 marks a row with no fixed load step. RefreshLegacyGrid
                                 ' treats any step of 0 or less the same way.
                                 .FixedLoadStep(i) = -1
                             Next i
@@ -157,12 +157,12 @@ Partial Public Class MainForm
         For i = 0 To 9
             Grid1.Item(6, i).Value = New String(Helpers.Config.Models(i + 1).ViewerFile)
         Next i
-        Call RefreshGrid2()
+        Call RefreshLegacyGrid()
         _dataChanged = False
         _isLoading = False
     End Sub
 
-    Private Sub RefreshGrid2()
+    Private Sub RefreshLegacyGrid()
         Dim i As Integer
         With Helpers.Config
             For i = 0 To 9

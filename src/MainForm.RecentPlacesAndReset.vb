@@ -13,16 +13,13 @@ Partial Public Class MainForm
     ''' Shared handler for all nine recent-file items; the clicked item's text is used as the full
     ''' path.
     ''' </summary>
-    Private Sub OpenRecentPlace(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRecent1.Click, mnuRecent2.Click, mnuRecent3.Click, mnuRecent4.Click, mnuRecent5.Click, mnuRecent6.Click, mnuRecent7.Click, mnuRecent8.Click, mnuRecent9.Click
+    Private Sub OpenRecentFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRecent1.Click, mnuRecent2.Click, mnuRecent3.Click, mnuRecent4.Click, mnuRecent5.Click, mnuRecent6.Click, mnuRecent7.Click, mnuRecent8.Click, mnuRecent9.Click
         Dim mnuItem As ToolStripMenuItem = sender
-        Dim msgbox As New NORLETEC_Message_Box.NORLETECMsgBox
         ' A missing file gets an explicit error here, and the form is left untouched.
         ' OpenProjectFile would otherwise return silently.
         If File.Exists(mnuItem.Text) = False Then
             With New NORLETEC_Message_Box.NORLETECMsgBox
-                Dim msg As String = _resources.GetString("sFileFindError")
-                Dim f As System.Drawing.Image = Nothing
-                .Display(msg, MsgBoxStyle.OkOnly, _resources.GetString("sMsgBoxTitle"), "", _resources.GetString("sOk"), "", f, Nothing)
+                .Display(_resources.GetString("sFileFindError"), MsgBoxStyle.OkOnly, _resources.GetString("sMsgBoxTitle"), "", _resources.GetString("sOk"), "", Nothing, Nothing)
             End With
         Else
             OpenProjectFile(mnuItem.Text)
@@ -44,7 +41,7 @@ Partial Public Class MainForm
         ' The extension test is case-sensitive. Any other extension leaves a reset form with
         ' _filePath set but nothing loaded.
         If fExt = ".eef" Then
-            LoadFile()
+            LoadLegacyFile()
         End If
 
         If fExt = ".eef2" Then
@@ -94,15 +91,15 @@ Partial Public Class MainForm
         For x As Integer = 0 To 8
             Sa(x) = mnuRecentPlaces.DropDownItems.Item(x).Text
         Next
-        Dim DateKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
-        DateKey.SetValue("Recent Places", Sa, RegistryValueKind.MultiString)
-        DateKey.Close()
+        Dim ProgramKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
+        ProgramKey.SetValue("Recent Places", Sa, RegistryValueKind.MultiString)
+        ProgramKey.Close()
     End Sub
 
     Private Sub LoadRecentPlaces()
-        Dim DateKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
-        If DateKey.GetValue("Recent Places") Is Nothing = False Then
-            Dim tempSA As String() = DateKey.GetValue("Recent Places", "")
+        Dim ProgramKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
+        If ProgramKey.GetValue("Recent Places") Is Nothing = False Then
+            Dim tempSA As String() = ProgramKey.GetValue("Recent Places", "")
             Dim temp As String
             Dim counter As Integer
             ' Non-empty entries are packed into the top slots through counter, so gaps in the
@@ -144,12 +141,11 @@ Partial Public Class MainForm
                 End If
             Next
         End If
-        DateKey.Close()
+        ProgramKey.Close()
     End Sub
 
     Private Sub OpenInExplorer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPlaces1.Click, mnuPlaces2.Click, mnuPlaces3.Click, mnuPlaces4.Click, mnuPlaces5.Click, mnuPlaces6.Click, mnuPlaces7.Click, mnuPlaces8.Click, mnuPlaces9.Click
         Dim mnuItem As ToolStripMenuItem = sender
-        Dim msgbox As New NORLETEC_Message_Box.NORLETECMsgBox
         ' The /root switch makes Explorer open with this folder as its top level.
         Process.Start("explorer.exe", "/root," & mnuItem.Text)
     End Sub
@@ -157,23 +153,20 @@ Partial Public Class MainForm
     Private Sub ConfirmUpdate(ByVal sender As Object, ByVal e As wyDay.Controls.BeforeArgs) Handles AutomaticUpdater1.BeforeInstalling
         Dim msgbox As New NORLETEC_Message_Box.NORLETECMsgBox
         With msgbox
-            Dim msg As String = _resources.GetString("sUpdateWarning")
-            Dim f As System.Drawing.Image = Nothing
-            Dim ret As Integer = .Display(msg, _
+            Dim ret As Integer = .Display(_resources.GetString("sUpdateWarning"), _
                     MsgBoxStyle.YesNo, _
-                    _resources.GetString("sMsgBoxTitle"), _resources.GetString("sYes"), _resources.GetString("sNo"), "", f, Nothing)
+                    _resources.GetString("sMsgBoxTitle"), _resources.GetString("sYes"), _resources.GetString("sNo"), "", Nothing, Nothing)
 
-            ' 7 is the value of MsgBoxResult.No. Cancelling stops the install, and nothing below
-            ' runs.
-            If ret = 7 Then
+            ' Cancelling stops the install, and nothing below runs.
+            If ret = MsgBoxResult.No Then
                 AutomaticUpdater1.Cancel()
                 Exit Sub
             End If
         End With
         ' Reached only when the user answers Yes.
-        Dim DateKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
-        DateKey.SetValue("LicenseAccept", "")
-        DateKey.Close()
+        Dim ProgramKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
+        ProgramKey.SetValue("LicenseAccept", "")
+        ProgramKey.Close()
         _skipSavePrompt = True
     End Sub
 
@@ -182,21 +175,19 @@ Partial Public Class MainForm
     Private Sub ConfirmLanguageChangeRestart(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLanguage.Click
         Dim msgbox As New NORLETEC_Message_Box.NORLETECMsgBox
         With msgbox
-            Dim msg As String = _resources.GetString("sWarning")
-            Dim f As System.Drawing.Image = Nothing
-            Dim ret As Integer = .Display(msg, _
+            Dim ret As Integer = .Display(_resources.GetString("sWarning"), _
                     MsgBoxStyle.YesNo, _
-                    _resources.GetString("sMsgBoxTitle"), _resources.GetString("sYes"), _resources.GetString("sNo"), "", f, Nothing)
+                    _resources.GetString("sMsgBoxTitle"), _resources.GetString("sYes"), _resources.GetString("sNo"), "", Nothing, Nothing)
             ' On No, nothing changes and the application keeps running.
-            If ret = 7 Then Exit Sub
+            If ret = MsgBoxResult.No Then Exit Sub
         End With
         ' The flags are set before the restart, which happens immediately after the language value
         ' is emptied.
         _dataChanged = False
         _skipSavePrompt = True
-        Dim DateKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
-        DateKey.SetValue("Language", "")
-        DateKey.Close()
+        Dim ProgramKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\NORLETEC eRCM Evaluator\", True)
+        ProgramKey.SetValue("Language", "")
+        ProgramKey.Close()
         Application.Restart()
     End Sub
 
@@ -298,20 +289,16 @@ Partial Public Class MainForm
 
     Private Sub ConfirmDiscardAndReset(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNewFile.Click
         Dim msgbox As New NORLETEC_Message_Box.NORLETECMsgBox
-        Dim msg As String
-        ' The prompt appears only when there are unsaved changes. Answering No (7) keeps
-        ' everything.
+        ' The prompt appears only when there are unsaved changes. Answering No keeps everything.
         If _dataChanged = True Then
             With msgbox
-                msg = _resources.GetString("sNotSavedWarning2")
-                Dim f As System.Drawing.Image = Nothing
-                If .Display(msg, MsgBoxStyle.YesNo, _resources.GetString("sMsgBoxTitle"), _resources.GetString("sYes"), _resources.GetString("sNo"), "", f, Nothing) = 7 Then
+                If .Display(_resources.GetString("sNotSavedWarning2"), MsgBoxStyle.YesNo, _resources.GetString("sMsgBoxTitle"), _resources.GetString("sYes"), _resources.GetString("sNo"), "", Nothing, Nothing) = MsgBoxResult.No Then
                     Exit Sub
                 End If
             End With
         End If
         ResetForm()
-        RunEvaluation()
+        DefineModels()
     End Sub
 
     ''' <summary>

@@ -15,7 +15,7 @@ Partial Public Class MainForm
     Friend WithEvents chkUseTextFilePoints As System.Windows.Forms.CheckBox
     Friend WithEvents OpenTextFileDialog As System.Windows.Forms.OpenFileDialog
 
-    Private Sub OpenReportFile(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuViewCurrenteRCMFile.Click
+    Private Sub OpenViewerFile(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuViewCurrenteRCMFile.Click
         ' EndEdit commits a pending cell edit so column 6 gives the file path as typed.
         Grid1.EndEdit()
         Dim FileName As String = CStr(Grid1.Item(6, Grid1.CurrentRow.Index).Value)
@@ -168,7 +168,7 @@ Partial Public Class MainForm
         End If
     End Sub
 
-    Private Sub InitializeRow(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuResetRow.Click
+    Private Sub ResetRow(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuResetRow.Click
         'Reset selected model to default values.
 
         Grid1.Item(0, _clickedRow).Value = "Model " & _clickedRow + 1
@@ -199,7 +199,7 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub ShowAcceptDialog(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuLicense.Click
+    Private Sub ShowLicense(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuLicense.Click
         LicenseForm.cmdReject.Visible = False
         LicenseForm.TextBox2.Visible = False
         LicenseForm.cmdAccept.Text = _resources.GetString("sOk")
@@ -299,11 +299,11 @@ Partial Public Class MainForm
     End Sub
 
 
-    Private Sub OnEvaluateClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuDefineUnits.Click
-        RunEvaluation()
+    Private Sub OnDefineModelsClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuDefineUnits.Click
+        DefineModels()
     End Sub
 
-    Private Sub RunEvaluation()
+    Private Sub DefineModels()
         Dim frmDefineUnits As New DefineModelsForm
         Dim I As Integer
 
@@ -327,7 +327,7 @@ Partial Public Class MainForm
 
     End Sub
 
-    Private Sub ShowStoredMessage(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblBaseConditions.Click
+    Private Sub ShowBaseConditionWarnings(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles lblBaseConditions.Click
         Dim norletecMsgBox1 As New NORLETEC_Message_Box.NORLETECMsgBox()
         norletecMsgBox1.Display(_accumulatedWarnings, MsgBoxStyle.OkOnly, "eRCM Evaluator", "", _resources.GetString("sOk"), "", Nothing, Nothing)
     End Sub

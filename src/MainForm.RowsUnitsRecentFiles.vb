@@ -32,19 +32,12 @@ Partial Public Class MainForm
         If _dataChanged Then
 
             Dim MsgBoxInstance As New NORLETEC_Message_Box.NORLETECMsgBox
-            Dim MsgBoxTitle As String = Helpers._resources.GetString("sMsgBoxTitle")
-            Dim MsgBoxText As String = Helpers._resources.GetString("sNotSavedWarning")
-            Dim MsgBoxButtons As Integer = 4
-            Dim MsgBoxText_MsgBoxButtonOne = Helpers._resources.GetString("sYes")
-            Dim MsgBoxText_MsgBoxButtonTwo = Helpers._resources.GetString("sNo")
-            Dim MsgBoxText_MsgBoxButtonThree = ""
-            Dim MsgBoxLogo As Image = Nothing
-            Dim Result As Integer = MsgBoxInstance.Display(MsgBoxText, MsgBoxButtons, MsgBoxTitle, _
-                                                           MsgBoxText_MsgBoxButtonOne, MsgBoxText_MsgBoxButtonTwo, MsgBoxText_MsgBoxButtonThree, _
-                                                           MsgBoxLogo, Nothing)
-            ' A result of 7 cancels the close and leaves everything open, with nothing saved. Any
-            ' other result falls through to saving the lists and closing the other forms.
-            If Result = 7 Then
+            Dim Result As Integer = MsgBoxInstance.Display(Helpers._resources.GetString("sNotSavedWarning"), MsgBoxStyle.YesNo, Helpers._resources.GetString("sMsgBoxTitle"), _
+                                                           Helpers._resources.GetString("sYes"), Helpers._resources.GetString("sNo"), "", _
+                                                           Nothing, Nothing)
+            ' No cancels the close and leaves everything open, with nothing saved. Any other
+            ' result falls through to saving the lists and closing the other forms.
+            If Result = MsgBoxResult.No Then
                 e.Cancel = True
                 Exit Sub
             End If
@@ -79,40 +72,37 @@ Partial Public Class MainForm
                 ' matching Helpers.Config entries move together. The current cell is not moved, so
                 ' the selection keeps its row index while the data moves.
                 If e.Modifiers = System.Windows.Forms.Keys.Alt Then 'Shift up the selected row
-                    Dim strCurrLocationName As String = CType(Grid1.CurrentRow.Cells(0).Value, String)
-                    Dim blnCurrLocation As Boolean = CType(Grid1.CurrentRow.Cells(1).Value, Boolean)
-                    Dim sngCurrLocationPressure As Single = ParseSingle(CStr(Grid1.CurrentRow.Cells(2).Value))
-                    Dim blnCurrLocationOp As Boolean = CType(Grid1.CurrentRow.Cells(3).Value, Boolean)
-                    Dim blnCurrLocationLevel As Boolean = CType(Grid1.CurrentRow.Cells(4).Value, Boolean)
-                    Dim strCurrLocationFittingType As String = CType(Grid1.CurrentRow.Cells(5).Value, String)
-                    Dim strCurrLocationEvaluationType As String = CType(Grid1.CurrentRow.Cells(6).Value, String)
+                    Dim currentName As String = CType(Grid1.CurrentRow.Cells(0).Value, String)
+                    Dim currentStepDown As Boolean = CType(Grid1.CurrentRow.Cells(1).Value, Boolean)
+                    Dim currentLowestSuction As Single = ParseSingle(CStr(Grid1.CurrentRow.Cells(2).Value))
+                    Dim currentIgnoreSpeed As Boolean = CType(Grid1.CurrentRow.Cells(3).Value, Boolean)
+                    Dim currentFixedStep As Boolean = CType(Grid1.CurrentRow.Cells(4).Value, Boolean)
+                    Dim currentViewerFile As String = CType(Grid1.CurrentRow.Cells(6).Value, String)
 
                     ' Config entries are offset by one from grid rows. For example, grid row 3
                     ' uses Config index 4, and the row above it uses index 3. The current row's
                     ' Config values are saved here before they are overwritten.
-                    Dim blnLocationTempBool As Boolean = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1)
-                    Dim sngLocationTempVal As Single = Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1)
-                    Dim blnLocationTempAmb As Boolean = Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1)
-                    ' The fitting type is held as a String and turned back with CInt when it is
-                    ' written to the other row.
-                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1), String)
+                    Dim savedStepDown As Boolean = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1)
+                    Dim savedLowestSuction As Single = Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1)
+                    Dim savedIgnoreSpeed As Boolean = Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1)
+                    Dim savedLoadStep As Integer = Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1)
                     ' New String copies the characters, so later writes to the shared Config entry
                     ' don't change this saved value.
-                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile)
+                    Dim savedViewerFile As String = New String(Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile)
 
-                    Dim cmbobx1 As DataGridViewComboBoxCell
-                    Dim cmbobx2 As DataGridViewComboBoxCell
-                    Dim cmbobxTemp As DataGridViewComboBoxCell
-                    cmbobx1 = CType(Grid1.Item(5, Grid1.CurrentRow.Index), DataGridViewComboBoxCell)
-                    cmbobx2 = CType(Grid1.Item(5, Grid1.CurrentRow.Index - 1), DataGridViewComboBoxCell)
+                    Dim currentCombo As DataGridViewComboBoxCell
+                    Dim otherCombo As DataGridViewComboBoxCell
+                    Dim spareCombo As DataGridViewComboBoxCell
+                    currentCombo = CType(Grid1.Item(5, Grid1.CurrentRow.Index), DataGridViewComboBoxCell)
+                    otherCombo = CType(Grid1.Item(5, Grid1.CurrentRow.Index - 1), DataGridViewComboBoxCell)
                     ' Each row's column-5 combo box has its own item list. The current row's list
-                    ' and value are copied into a spare cell before cmbobx1 is rebuilt from the
+                    ' and value are copied into a spare cell before currentCombo is rebuilt from the
                     ' row above.
-                    cmbobxTemp = New DataGridViewComboBoxCell
-                    For i = 0 To cmbobx1.Items.Count - 1
-                        cmbobxTemp.Items.Add(cmbobx1.Items(i))
+                    spareCombo = New DataGridViewComboBoxCell
+                    For i = 0 To currentCombo.Items.Count - 1
+                        spareCombo.Items.Add(currentCombo.Items(i))
                     Next i
-                    cmbobxTemp.Value = cmbobx1.Value
+                    spareCombo.Value = currentCombo.Value
 
                     Grid1.CurrentRow.Cells(0).Value = Grid1.Item(0, Grid1.CurrentCell.RowIndex - 1).Value
                     Grid1.CurrentRow.Cells(1).Value = Grid1.Item(1, Grid1.CurrentCell.RowIndex - 1).Value
@@ -121,11 +111,11 @@ Partial Public Class MainForm
                     Grid1.CurrentRow.Cells(4).Value = Grid1.Item(4, Grid1.CurrentCell.RowIndex - 1).Value
                     ' The item list is replaced before Value is set, so the new value is already
                     ' one of the combo box's items.
-                    cmbobx1.Items.Clear()
-                    For i = 0 To cmbobx2.Items.Count - 1
-                        cmbobx1.Items.Add(cmbobx2.Items(i))
+                    currentCombo.Items.Clear()
+                    For i = 0 To otherCombo.Items.Count - 1
+                        currentCombo.Items.Add(otherCombo.Items(i))
                     Next i
-                    cmbobx1.Value = cmbobx2.Value
+                    currentCombo.Value = otherCombo.Value
                     Grid1.CurrentRow.Cells(6).Value = Grid1.Item(6, Grid1.CurrentCell.RowIndex - 1).Value
 
                     Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex)
@@ -134,25 +124,25 @@ Partial Public Class MainForm
                     Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex)
                     Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile = Helpers.Config.Models(Grid1.CurrentCell.RowIndex).ViewerFile
 
-                    Grid1.Item(0, Grid1.CurrentCell.RowIndex - 1).Value = strCurrLocationName
-                    Grid1.Item(1, Grid1.CurrentCell.RowIndex - 1).Value = blnCurrLocation
-                    Grid1.Item(2, Grid1.CurrentCell.RowIndex - 1).Value = sngCurrLocationPressure
-                    Grid1.Item(3, Grid1.CurrentCell.RowIndex - 1).Value = blnCurrLocationOp
-                    Grid1.Item(4, Grid1.CurrentCell.RowIndex - 1).Value = blnCurrLocationLevel
+                    Grid1.Item(0, Grid1.CurrentCell.RowIndex - 1).Value = currentName
+                    Grid1.Item(1, Grid1.CurrentCell.RowIndex - 1).Value = currentStepDown
+                    Grid1.Item(2, Grid1.CurrentCell.RowIndex - 1).Value = currentLowestSuction
+                    Grid1.Item(3, Grid1.CurrentCell.RowIndex - 1).Value = currentIgnoreSpeed
+                    Grid1.Item(4, Grid1.CurrentCell.RowIndex - 1).Value = currentFixedStep
 
-                    cmbobx2.Items.Clear()
-                    For i = 0 To cmbobxTemp.Items.Count - 1
-                        cmbobx2.Items.Add(cmbobxTemp.Items(i))
+                    otherCombo.Items.Clear()
+                    For i = 0 To spareCombo.Items.Count - 1
+                        otherCombo.Items.Add(spareCombo.Items(i))
                     Next i
-                    cmbobx2.Value = cmbobxTemp.Value
+                    otherCombo.Value = spareCombo.Value
 
-                    Grid1.Item(6, Grid1.CurrentCell.RowIndex - 1).Value = strCurrLocationEvaluationType
+                    Grid1.Item(6, Grid1.CurrentCell.RowIndex - 1).Value = currentViewerFile
 
-                    Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex) = blnLocationTempBool
-                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex) = sngLocationTempVal
-                    Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex) = blnLocationTempAmb
-                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex) = CInt(strLocationInsertedFittingType)
-                    Helpers.Config.Models(Grid1.CurrentCell.RowIndex).ViewerFile = CType(strLocationInsertedEvaluationType, Char())
+                    Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex) = savedStepDown
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex) = savedLowestSuction
+                    Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex) = savedIgnoreSpeed
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex) = savedLoadStep
+                    Helpers.Config.Models(Grid1.CurrentCell.RowIndex).ViewerFile = CType(savedViewerFile, Char())
 
                 End If
 
@@ -162,42 +152,41 @@ Partial Public Class MainForm
                 ' Alt+Down mirrors Alt+Up with the row below. RowIndex + 1 is the current row's
                 ' Config index and RowIndex + 2 is the row below's.
                 If e.Modifiers = System.Windows.Forms.Keys.Alt Then 'Shift down the selected row
-                    Dim strCurrLocationName As String = CType(Grid1.CurrentRow.Cells(0).Value, String)
-                    Dim blnCurrLocation As Boolean = CType(Grid1.CurrentRow.Cells(1).Value, Boolean)
-                    Dim sngCurrLocationPressure As Single = ParseSingle(CStr(Grid1.CurrentRow.Cells(2).Value))
-                    Dim blnCurrLocationOp As Boolean = CType(Grid1.CurrentRow.Cells(3).Value, Boolean)
-                    Dim blnCurrLocationLevel As Boolean = CType(Grid1.CurrentRow.Cells(4).Value, Boolean)
-                    Dim strCurrLocationFittingType As String = CType(Grid1.CurrentRow.Cells(5).Value, String)
-                    Dim strCurrLocationEvaluationType As String = CType(Grid1.CurrentRow.Cells(6).Value, String)
+                    Dim currentName As String = CType(Grid1.CurrentRow.Cells(0).Value, String)
+                    Dim currentStepDown As Boolean = CType(Grid1.CurrentRow.Cells(1).Value, Boolean)
+                    Dim currentLowestSuction As Single = ParseSingle(CStr(Grid1.CurrentRow.Cells(2).Value))
+                    Dim currentIgnoreSpeed As Boolean = CType(Grid1.CurrentRow.Cells(3).Value, Boolean)
+                    Dim currentFixedStep As Boolean = CType(Grid1.CurrentRow.Cells(4).Value, Boolean)
+                    Dim currentViewerFile As String = CType(Grid1.CurrentRow.Cells(6).Value, String)
 
-                    Dim blnLocationTempBool As Boolean = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1)
-                    Dim sngLocationTempVal As Single = Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1)
-                    Dim blnLocationTempAmb As Boolean = Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1)
-                    Dim strLocationInsertedFittingType As String = CType(Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1), String)
-                    Dim strLocationInsertedEvaluationType As String = New String(Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile)
+                    Dim savedStepDown As Boolean = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1)
+                    Dim savedLowestSuction As Single = Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1)
+                    Dim savedIgnoreSpeed As Boolean = Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1)
+                    Dim savedLoadStep As Integer = Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1)
+                    Dim savedViewerFile As String = New String(Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile)
 
-                    Dim cmbobx1 As DataGridViewComboBoxCell
-                    Dim cmbobx2 As DataGridViewComboBoxCell
-                    Dim cmbobxTemp As DataGridViewComboBoxCell
-                    cmbobx1 = CType(Grid1.Item(5, Grid1.CurrentRow.Index), DataGridViewComboBoxCell)
+                    Dim currentCombo As DataGridViewComboBoxCell
+                    Dim otherCombo As DataGridViewComboBoxCell
+                    Dim spareCombo As DataGridViewComboBoxCell
+                    currentCombo = CType(Grid1.Item(5, Grid1.CurrentRow.Index), DataGridViewComboBoxCell)
                     ' Row Index + 1 must exist in the grid, or the cast and the reads below fail.
-                    cmbobx2 = CType(Grid1.Item(5, Grid1.CurrentRow.Index + 1), DataGridViewComboBoxCell)
-                    cmbobxTemp = New DataGridViewComboBoxCell
-                    For i = 0 To cmbobx1.Items.Count - 1
-                        cmbobxTemp.Items.Add(cmbobx1.Items(i))
+                    otherCombo = CType(Grid1.Item(5, Grid1.CurrentRow.Index + 1), DataGridViewComboBoxCell)
+                    spareCombo = New DataGridViewComboBoxCell
+                    For i = 0 To currentCombo.Items.Count - 1
+                        spareCombo.Items.Add(currentCombo.Items(i))
                     Next i
-                    cmbobxTemp.Value = cmbobx1.Value
+                    spareCombo.Value = currentCombo.Value
 
                     Grid1.CurrentRow.Cells(0).Value = Grid1.Item(0, Grid1.CurrentCell.RowIndex + 1).Value
                     Grid1.CurrentRow.Cells(1).Value = Grid1.Item(1, Grid1.CurrentCell.RowIndex + 1).Value
                     Grid1.CurrentRow.Cells(2).Value = Grid1.Item(2, Grid1.CurrentCell.RowIndex + 1).Value
                     Grid1.CurrentRow.Cells(3).Value = Grid1.Item(3, Grid1.CurrentCell.RowIndex + 1).Value
                     Grid1.CurrentRow.Cells(4).Value = Grid1.Item(4, Grid1.CurrentCell.RowIndex + 1).Value
-                    cmbobx1.Items.Clear()
-                    For i = 0 To cmbobx2.Items.Count - 1
-                        cmbobx1.Items.Add(cmbobx2.Items(i))
+                    currentCombo.Items.Clear()
+                    For i = 0 To otherCombo.Items.Count - 1
+                        currentCombo.Items.Add(otherCombo.Items(i))
                     Next i
-                    cmbobx1.Value = cmbobx2.Value
+                    currentCombo.Value = otherCombo.Value
                     Grid1.CurrentRow.Cells(6).Value = Grid1.Item(6, Grid1.CurrentCell.RowIndex + 1).Value
 
                     Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 2)
@@ -206,23 +195,23 @@ Partial Public Class MainForm
                     Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 2)
                     Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 1).ViewerFile = Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 2).ViewerFile
 
-                    Grid1.Item(0, Grid1.CurrentCell.RowIndex + 1).Value = strCurrLocationName
-                    Grid1.Item(1, Grid1.CurrentCell.RowIndex + 1).Value = blnCurrLocation
-                    Grid1.Item(2, Grid1.CurrentCell.RowIndex + 1).Value = sngCurrLocationPressure
-                    Grid1.Item(3, Grid1.CurrentCell.RowIndex + 1).Value = blnCurrLocationOp
-                    Grid1.Item(4, Grid1.CurrentCell.RowIndex + 1).Value = blnCurrLocationLevel
-                    cmbobx2.Items.Clear()
-                    For i = 0 To cmbobxTemp.Items.Count - 1
-                        cmbobx2.Items.Add(cmbobxTemp.Items(i))
+                    Grid1.Item(0, Grid1.CurrentCell.RowIndex + 1).Value = currentName
+                    Grid1.Item(1, Grid1.CurrentCell.RowIndex + 1).Value = currentStepDown
+                    Grid1.Item(2, Grid1.CurrentCell.RowIndex + 1).Value = currentLowestSuction
+                    Grid1.Item(3, Grid1.CurrentCell.RowIndex + 1).Value = currentIgnoreSpeed
+                    Grid1.Item(4, Grid1.CurrentCell.RowIndex + 1).Value = currentFixedStep
+                    otherCombo.Items.Clear()
+                    For i = 0 To spareCombo.Items.Count - 1
+                        otherCombo.Items.Add(spareCombo.Items(i))
                     Next i
-                    cmbobx2.Value = cmbobxTemp.Value
-                    Grid1.Item(6, Grid1.CurrentCell.RowIndex + 1).Value = strCurrLocationEvaluationType
+                    otherCombo.Value = spareCombo.Value
+                    Grid1.Item(6, Grid1.CurrentCell.RowIndex + 1).Value = currentViewerFile
 
-                    Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempBool
-                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 2) = sngLocationTempVal
-                    Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 2) = blnLocationTempAmb
-                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 2) = CInt(strLocationInsertedFittingType)
-                    Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 2).ViewerFile = CType(strLocationInsertedEvaluationType, Char())
+                    Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 2) = savedStepDown
+                    Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 2) = savedLowestSuction
+                    Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 2) = savedIgnoreSpeed
+                    Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 2) = savedLoadStep
+                    Helpers.Config.Models(Grid1.CurrentCell.RowIndex + 2).ViewerFile = CType(savedViewerFile, Char())
 
                 End If
 

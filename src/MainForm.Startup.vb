@@ -335,12 +335,12 @@ Partial Public Class MainForm
 		cmdCollapseGrid.Visible = False
 	End Sub
 
-	Private Sub CollapseGridOnCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles Grid1.ColumnHeaderMouseDoubleClick
+	Private Sub CollapseGridOnColumnHeaderDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles Grid1.ColumnHeaderMouseDoubleClick
 		Grid1.Height = _gridHeight
 		cmdCollapseGrid.Visible = False
 	End Sub
 
-	Private Sub CollapseGridOnHeaderDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Grid1.MouseDoubleClick
+	Private Sub CollapseGridOnGridDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Grid1.MouseDoubleClick
 		' Mono never raises ColumnHeaderMouseDoubleClick: a double click on the header row collapses here.
 		If Grid1.HitTest(e.X, e.Y).Type = DataGridViewHitTestType.ColumnHeader Then CollapseGridOnMouseClick(sender, e)
 	End Sub

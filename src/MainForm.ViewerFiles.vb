@@ -24,7 +24,6 @@ Partial Public Class MainForm
     ''' Returns True only when SecondKernel reports a successful load.
     ''' </summary>
     Private Function LoadSecondaryViewerFile(ByVal unitIndex As Integer, ByVal checkBaseConditions As Boolean) As Boolean
-        Dim aciMsgBox As New NORLETECMsgBox
         Dim fileName As String
         Dim fileLoaded As Boolean = False
         fileName = New String(CType(Trim(Helpers.Config.Models(unitIndex).SecondaryViewerFile), Char())) ' file to load
@@ -152,7 +151,6 @@ Partial Public Class MainForm
     ''' primary file loaded successfully, and problems are written to txtReport.
     ''' </summary>
     Private Function LoadPrimaryViewerFile(ByVal unitIndex As Integer, ByVal checkBaseConditions As Boolean) As Boolean
-        Dim aciMsgBox As New NORLETECMsgBox
         Dim fileName As String
         Dim fileLoaded As Boolean = False
         fileName = New String(CType(Trim(Helpers.Config.Models(unitIndex).ViewerFile), Char())) ' file to load
@@ -312,7 +310,7 @@ Partial Public Class MainForm
     ''' <summary>
     ''' _isSettingRanges is raised for the duration of ComputeRanges.
     ''' </summary>
-    Private Sub HandleRefreshRequest(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAutoSetRanges.Click
+    Private Sub SetRangesFromModels(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAutoSetRanges.Click
         _isSettingRanges = True
         ComputeRanges()
         _isSettingRanges = False
