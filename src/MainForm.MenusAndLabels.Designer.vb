@@ -5,20 +5,15 @@ Partial Class MainForm
     Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RangeGrid As System.Windows.Forms.DataGridView
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
-    Friend WithEvents RangesGroup As System.Windows.Forms.GroupBox
     Friend WithEvents gbInstructions As System.Windows.Forms.GroupBox
     Friend WithEvents txtInstructions As System.Windows.Forms.TextBox
     Friend WithEvents Label99 As System.Windows.Forms.Label
-    Friend WithEvents UnitSelector As System.Windows.Forms.ComboBox
-    Friend WithEvents EvaluateButton As System.Windows.Forms.Button
     Friend WithEvents mnuNewFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuOpenFile As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuSaveFile As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SaveFileAsMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
@@ -44,6 +39,4 @@ Partial Class MainForm
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents mnuOpenLegacy As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CalculationProgress As System.Windows.Forms.ProgressBar
-    Friend WithEvents InfoLabel14 As System.Windows.Forms.Label
 End Class

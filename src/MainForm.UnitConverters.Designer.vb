@@ -1,11 +1,6 @@
 Partial Class MainForm
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents UnitConverter0 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter1 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter22 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter21 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter20 As UnitConversion.UnitConvert
     Friend WithEvents UnitConvert19 As UnitConversion.UnitConvert
     Friend WithEvents UnitConvert18 As UnitConversion.UnitConvert
     Friend WithEvents UnitConvert17 As UnitConversion.UnitConvert
@@ -16,11 +11,5 @@ Partial Class MainForm
     Friend WithEvents UnitConvert12 As UnitConversion.UnitConvert
     Friend WithEvents UnitConvert11 As UnitConversion.UnitConvert
     Friend WithEvents UnitConvert10 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter9 As UnitConversion.UnitConvert
     Friend WithEvents UnitConvert8 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter7 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter6 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter5 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter4 As UnitConversion.UnitConvert
-    Friend WithEvents UnitConverter3 As UnitConversion.UnitConvert
 End Class
