@@ -18,7 +18,7 @@ Partial Public Class AboutForm
         lblPublishDate.Text = "Publish Date: " & publishDate
         lblCopyright.Text = My.Application.Info.Copyright
         ' Reads the version through My.Forms.MainForm, so that form's FirstKernel must be usable.
-        lblKernelVers.Text = "Kernel Version: " & CStr(My.Forms.MainForm.FirstKernel.KernelVersion())
+        lblKernelVers.Text = "Kernel Version: " & My.Forms.MainForm.FirstKernel.KernelVersion()
 
     End Sub
 

@@ -107,9 +107,6 @@ Public Class DefineModelsForm
         Dim j As Integer, i As Integer
         Dim FirstOpenRow As Integer
         Grid1.EndEdit()
-        'Get the co-ordinates of row/column where item is dropped
-        'Translate from screen to client coordinates
-        Grid1.PointToClient(New System.Drawing.Point(e.X, e.Y))
         'Load all files names (fullfilepaths) into an array of files
         Dim MyFiles() As String
         MyFiles = CType(e.Data.GetData(DataFormats.FileDrop), String())

@@ -34,7 +34,6 @@ Partial Public Class MainForm
 
         Dim frameTorque As Single
         Dim minDischarge As Single
-        Dim stageTemp As Single
         Dim loadStep As Single
         Dim secondLoadStep As Single
         Dim secondBhpLimit As Single
@@ -343,11 +342,10 @@ Partial Public Class MainForm
                                 FirstKernel.ACI_SetStageDataGasCooledTempF(index - 1, stageTemps(index))
                             End If
                             If useSecondKernel Then
-                                stageTemp = stageTemps(index)
                                 If index <= SecondKernel.NumberOfStages Then
-                                    SecondKernel.ACI_SetStageDataBaseTs(index, stageTemp)
-                                    SecondKernel.ACI_ChangeSuctTempF(stageTemp, index, True)
-                                    SecondKernel.ACI_SetStageDataGasCooledTempF(index - 1, stageTemp)
+                                    SecondKernel.ACI_SetStageDataBaseTs(index, stageTemps(index))
+                                    SecondKernel.ACI_ChangeSuctTempF(stageTemps(index), index, True)
+                                    SecondKernel.ACI_SetStageDataGasCooledTempF(index - 1, stageTemps(index))
                                 End If
                             End If
                         Next
@@ -387,8 +385,7 @@ Partial Public Class MainForm
                             For index = 2 To 6
                                 FirstKernel.ACI_ChangeSuctTempF(stageTemps(index), index, True)
                                 If useSecondKernel Then
-                                    stageTemp = stageTemps(index)
-                                    SecondKernel.ACI_ChangeSuctTempF(stageTemp, index, True)
+                                    SecondKernel.ACI_ChangeSuctTempF(stageTemps(index), index, True)
                                 End If
                             Next
                             'Assign pressures

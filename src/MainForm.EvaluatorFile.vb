@@ -129,18 +129,18 @@ Partial Public Class MainForm
                         ' Index 1 to 6 maps to UnitConvert9, 11 … 19 in gbRanges. The low/high
                         ' loop below reuses those same controls for values.
                         Dim unitControl As UnitConversion.UnitConvert = CType(FindControlByName(Me.gbRanges, "UnitConvert" & CStr(7 + 2 * index)), UnitConversion.UnitConvert)
-                        value = reader.ReadString.ToString
+                        value = reader.ReadString
                         .StageTemperatureUnits(index).Data = value.ToCharArray()
                         unitControl.DisplayUnit = Trim(value)
                     Next
 
-                    value = reader.ReadString.ToString
+                    value = reader.ReadString
                     .AmbientTemperatureUnit = value.ToCharArray()
                     UnitConvert21.DisplayUnit = value
-                    value = reader.ReadString.ToString
+                    value = reader.ReadString
                     .PressureDifferenceUnit = value.ToCharArray()
                     UnitConvert22.DisplayUnit = value
-                    value = reader.ReadString.ToString
+                    value = reader.ReadString
                     .FlowUnit = value.ToCharArray()
                     UnitConvert23.DisplayUnit = value
 
@@ -162,7 +162,7 @@ Partial Public Class MainForm
 
                     value = reader.ReadSingle.ToString
                     .Speed.Minimum = ParseSingle(value)
-                    UnitConvert4.ReturnValue = CStr(Format(.Speed.Minimum, "###0"))
+                    UnitConvert4.ReturnValue = Format(.Speed.Minimum, "###0")
                     value = reader.ReadSingle.ToString
                     .Speed.Maximum = ParseSingle(value)
                     UnitConvert5.ReturnValue = Format(.Speed.Maximum, "###0")
@@ -190,7 +190,6 @@ Partial Public Class MainForm
 
                     value = reader.ReadInt32.ToString
                     .PointCountIndex = CInt(ParseSingle(value))
-                    Math.Min(2, Math.Max(0, CInt(value)))
                     ComboBox1.SelectedIndex = .PointCountIndex
                     value = reader.ReadSingle.ToString
                     .AmbientTemperature.Minimum = CSng(value)

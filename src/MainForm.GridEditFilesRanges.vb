@@ -6,8 +6,6 @@ Partial Public Class MainForm
     Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
     Friend WithEvents Label14 As System.Windows.Forms.Label
 
-#Region "Internal Variables"
-#End Region
 
 
     ''' <summary>
@@ -21,12 +19,12 @@ Partial Public Class MainForm
 
 
         Select Case e.ColumnIndex
-            Case 1   'Name of Unit
+            Case 1   'Step Ps down
                 Helpers.Config.StepDownSuction(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
-                ' An unchecked unit is stored with value 0 and its value cell is locked until it
-                ' is checked again.
+                ' An unchecked model stores a lowest Ps of 0 and its lowest-Ps cell is locked until
+                ' it is checked again.
                 If Grid1.CurrentCell.Value = False Then
-                    'Make operational category blank and set value to zero
+                    'Lock the lowest Ps and set it to zero
                     Grid1(2, Grid1.CurrentCell.RowIndex).ReadOnly = True
                     Grid1(2, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.LightGray
                     Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = 0
@@ -36,7 +34,7 @@ Partial Public Class MainForm
                     Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(CStr(Grid1(2, e.RowIndex).Value))
                 End If
                 Grid1.EndEdit()
-            Case 2  'Units
+            Case 2  'Lowest Ps
                 Value = Grid1(e.ColumnIndex, e.RowIndex).Value
                 ' Clearing the cell stores 0. The early exit skips hiding the progress bar and
                 ' label.
@@ -47,31 +45,30 @@ Partial Public Class MainForm
                     Exit Sub
                 Else
                     ' Entries are clamped to 0-5000 in the grid and in the stored value.
-                    If ParseSingle(Grid1(e.ColumnIndex, e.RowIndex).Value) > CSng(5000) Then    'Limit of 5000 psi
+                    If ParseSingle(Grid1(e.ColumnIndex, e.RowIndex).Value) > 5000 Then    'Limit of 5000 psi
                         'EDITED:  03/28/13 This should no longer be needed...data cannot be entered if the value is greater than this
                         Grid1(e.ColumnIndex, e.RowIndex).Value = 5000    'Limit of 5000 psi
                         Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
-                    ElseIf ParseSingle(Grid1(e.ColumnIndex, e.RowIndex).Value) < CSng(0) Then
+                    ElseIf ParseSingle(Grid1(e.ColumnIndex, e.RowIndex).Value) < 0 Then
                         Grid1(e.ColumnIndex, e.RowIndex).Value = 0
                         Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = CSng(Grid1.CurrentCell.Value)
                     Else
                         Helpers.Config.LowestSuction(Grid1.CurrentCell.RowIndex + 1) = ParseSingle(Grid1.CurrentCell.Value)
                     End If
                 End If
-            Case 3  'Experience Consequence
+            Case 3  'Ignore safe speed
                 Helpers.Config.IgnoreSafeSpeed(Grid1.CurrentCell.RowIndex + 1) = CBool(Grid1.CurrentCell.Value)
                 Grid1.EndEdit()
-            Case 4  'Recovery Consequence  
-                ' Without a recovery consequence the mechanism is stored as -1 and its cell is
-                ' locked.
+            Case 4  'Fixed load step
+                ' Without a fixed load step the step is stored as -1 and its cell is locked.
                 If Grid1.CurrentCell.Value = False Then
-                    'Make recovery mechanism blank and set value to -1
+                    'Lock the load step and set it to -1
                     Grid1(5, Grid1.CurrentCell.RowIndex).ReadOnly = True
                     Grid1(5, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.LightGray
                     Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = -1
                     Grid1.EndEdit()
                 Else
-                    'Set recovery mechanism to the chosen value
+                    'Set the load step to the chosen value
                     Grid1(5, Grid1.CurrentCell.RowIndex).ReadOnly = False
                     Grid1(5, Grid1.CurrentCell.RowIndex).Style.BackColor = Color.White
                     cbo1 = Grid1(5, e.RowIndex)
@@ -84,7 +81,7 @@ Partial Public Class MainForm
                         End If
                     Next
                 End If
-            Case 5  'Recovery Mechanism
+            Case 5  'Load step
                 Value = ""
                 cbo1 = Grid1(5, e.RowIndex)
                 ' When no item matches, x ends at Items.Count and Value stays empty.
@@ -103,7 +100,7 @@ Partial Public Class MainForm
                 Else
                     Helpers.Config.FixedLoadStep(Grid1.CurrentCell.RowIndex + 1) = x
                 End If
-            Case 7  'System Description
+            Case 7  'Viewer file
                 Value = Grid1.CurrentCell.Value
                 ' An empty cell gives Nothing, which is mapped to "" so ToCharArray has a string
                 ' to work on.
@@ -145,9 +142,7 @@ Partial Public Class MainForm
             AddRecentPlace()
             AddRecentFile()
 
-            Dim myStream As Stream
-            myStream = SaveFileDialog.OpenFile()
-            SaveFile(myStream)
+            SaveFile(SaveFileDialog.OpenFile())
 
         End If
 
@@ -211,8 +206,7 @@ Partial Public Class MainForm
             ' The form is cleared before the new path is set and the file is loaded.
             ResetForm()
             Helpers._filePath = OpenFileDialog.FileName
-            Dim s As String = OpenFileDialog.FileName
-            Dim NextPosition As Integer = s.LastIndexOf(Path.DirectorySeparatorChar)
+            Dim NextPosition As Integer = OpenFileDialog.FileName.LastIndexOf(Path.DirectorySeparatorChar)
             Helpers._fileFolder = Strings.Left(OpenFileDialog.FileName, NextPosition)
             LoadEvaluatorFile()
             AddRecentFile()

@@ -81,7 +81,6 @@ Partial Public Class MainForm
                     ' ComboBox1.SelectedIndex, so a value outside the list throws and the catch
                     ' block resets the form.
                     .PointCountIndex = CInt(ParseSingle(line))
-                    Call Math.Min(2.0F, Math.Max(0.0F, ParseSingle(line)))
                     ComboBox1.SelectedIndex = .PointCountIndex
                     ' Each trailing section is optional. A file that ends early stops at the last
                     ' complete section, and the later sections get defaults. If even the anchor

@@ -352,17 +352,14 @@ Partial Public Class MainForm
             comboCell.Value = ""
             Grid1(6, counter).Value = Nothing
         Next
-        Dim inner As Integer
         With Config
             .AtmPressure = 14.7F
             .BasePressure = 14.7F
             .BaseTemperature = 60
             ' Config arrays are used from 1 to 50, while grid rows run from 0 to 49.
             For counter = 1 To 50
-                For inner = 1 To 512
-                    .Models(counter).ViewerFile = "".ToCharArray()
-                    .Models(counter).SecondaryViewerFile = "".ToCharArray()
-                Next
+                .Models(counter).ViewerFile = "".ToCharArray()
+                .Models(counter).SecondaryViewerFile = "".ToCharArray()
                 .Models(counter).Name = ""
                 .StepDownSuction(counter) = False
                 .FixedLoadStep(counter) = -1

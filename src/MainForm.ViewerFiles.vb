@@ -4,15 +4,6 @@ Imports NORLETEC_Message_Box
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form
 
-#Region "Module Level variables"
-#End Region
-
-#Region "Public Class level variables"
-#End Region
-
-#Region "Form Level variables"
-#End Region
-
 #Region "Controls"
     Friend WithEvents UnitConvert9 As UnitConversion.UnitConvert
     Friend WithEvents lblBaseConditions As System.Windows.Forms.Label
@@ -115,13 +106,13 @@ Partial Public Class MainForm
                         atmWarning &= "Would you like to use the Common Atmospheric Pressure (Yes) for this model?"
                         Dim atmMsgBox As New NORLETECMsgBox
                         If atmMsgBox.Display(atmWarning, MsgBoxStyle.YesNo, "eRCM Unit Staging", "Yes", "No", "", Nothing, Nothing) = MsgBoxResult.Yes Then
-                            SecondKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.AtmPressure))
+                            SecondKernel.ACI_SetStationATMPressure(Helpers.Config.AtmPressure)
                         End If
                     End If
                 End If
                 ' As in the primary load, the common base conditions are applied regardless of the
                 ' warning.
-                SecondKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.BasePressure), CDbl(Helpers.Config.BaseTemperature))
+                SecondKernel.ACI_ChangeBaseConditions(Helpers.Config.BasePressure, Helpers.Config.BaseTemperature)
                 ' change ambient temperature to 60 degF
                 SecondKernel.ACI_ChangeAmbientTempF(60)
                 SecondKernel.ACI_ChangeSpeed(SecondKernel.RangeInfo(1, 6))
@@ -264,14 +255,14 @@ Partial Public Class MainForm
                         atmWarning &= "Would you like to use the Common Atmospheric Pressure (Yes) for this model?"
                         Dim atmMsgBox As New NORLETECMsgBox
                         If atmMsgBox.Display(atmWarning, MsgBoxStyle.YesNo, "eRCM Unit Staging", "Yes", "No", "", Nothing, Nothing) = MsgBoxResult.Yes Then
-                            FirstKernel.ACI_SetStationATMPressure(CDbl(Helpers.Config.AtmPressure))
+                            FirstKernel.ACI_SetStationATMPressure(Helpers.Config.AtmPressure)
                         End If
                     End If
                 End If
                 ' The common base conditions are applied whether or not a mismatch was checked or
                 ' found. The base warning only informs; atmospheric pressure is the one value the
                 ' user may choose to replace.
-                FirstKernel.ACI_ChangeBaseConditions(CDbl(Helpers.Config.BasePressure), CDbl(Helpers.Config.BaseTemperature))
+                FirstKernel.ACI_ChangeBaseConditions(Helpers.Config.BasePressure, Helpers.Config.BaseTemperature)
                 ' change ambient temperature to 60 degF
                 FirstKernel.ACI_ChangeAmbientTempF(60)
                 ' Speed, operating conditions and the single-point calculation follow the base and
