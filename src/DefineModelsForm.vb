@@ -55,7 +55,7 @@ Public Class DefineModelsForm
         Dim ii As Integer
         ' Config models are numbered 1 to 50 while grid rows start at 0, so model ii fills row ii
         ' - 1.
-        For ii = 1 To 50
+        For ii = 1 To ModelCount
             With Helpers.Config.Models(ii)
                 ' The viewer files are character arrays shown as strings.
                 Grid1(3, ii - 1).Value = New String(.ViewerFile)
@@ -68,7 +68,7 @@ Public Class DefineModelsForm
         ' The guard keeps a second call from adding another fifty rows.
         If mGridInitialized = False Then
             With Grid1
-                .Rows.Add(50)
+                .Rows.Add(ModelCount)
                 ' Widths follow the grid width: at 710 pixels the columns get 71, 99 and 71, and
                 ' the file column fills the rest.
                 .Columns(0).Width = .Width * 0.1
@@ -94,7 +94,7 @@ Public Class DefineModelsForm
     End Sub
     Private Sub SaveGridToConfig()
         Dim ii As Integer
-        For ii = 1 To 50
+        For ii = 1 To ModelCount
             With Helpers.Config.Models(ii)
                 ' Each cell's string is turned back into a character array for the model.
                 .ViewerFile = CType(Grid1(3, ii - 1).Value, Char())

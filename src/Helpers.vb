@@ -1,7 +1,6 @@
 Module Helpers
 
-    Public Const _
-    DefaultLimit As Long = 50
+    Public Const ModelCount As Integer = 50
 
     ''' <summary>
     ''' Configuration is a structure, so assigning Config copies its scalar fields while its arrays

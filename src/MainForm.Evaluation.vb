@@ -185,7 +185,7 @@ Partial Public Class MainForm
             _accumulatedWarnings = ""
 
             'Calculate total number of runs, so that we don't guess incorrectly
-            For modelIndex = 1 To 50
+            For modelIndex = 1 To ModelCount
                 ' First pass only counts runs for the progress bar. Each loadable model adds
                 ' pointCount runs.
                 If LoadPrimaryViewerFile(modelIndex, True) Then
@@ -204,7 +204,7 @@ Partial Public Class MainForm
             Next
 
             'Iterate through every model
-            For modelIndex = 1 To 50
+            For modelIndex = 1 To ModelCount
                 .ModelEvaluated(modelIndex) = LoadPrimaryViewerFile(modelIndex, False)
 
                 ' The second kernel takes part only in special mode and this model's file
@@ -547,7 +547,7 @@ Partial Public Class MainForm
             '4. Find maximum to highlight, if any (must be above at least one chosen model)
             maxCount = 0
             ' maxCount is the largest number of covered points of any model.
-            For modelIndex = 1 To 50
+            For modelIndex = 1 To ModelCount
                 If .CoveredPoints(modelIndex) > maxCount Then
                     maxCount = .CoveredPoints(modelIndex)
                 End If
@@ -563,7 +563,7 @@ Partial Public Class MainForm
             ' 100 points, with maxCount 100, gives 40 against 45. The strict > keeps the lower
             ' model on a tie. Because every ratio beats -1, bestModel is at least 1 after this
             ' loop. Ranking uses the totals before unit conversion.
-            For modelIndex = 1 To 50
+            For modelIndex = 1 To ModelCount
                 If .TotalFlow(modelIndex) / maxCount > maxRatio Then
                     maxRatio = .TotalFlow(modelIndex) / maxCount
                     bestModel = modelIndex
@@ -571,13 +571,13 @@ Partial Public Class MainForm
             Next
             '6. Send overview and tested models to text box.   Convert flow units on the fly.
             txtReport.Text = ""
-            For modelIndex = 1 To 50
+            For modelIndex = 1 To ModelCount
                 ' Totals are treated as MMSCFD and converted to the display unit only for the
                 ' report.
                 .TotalFlow(modelIndex) = UnitConvert23.Convert(.TotalFlow(modelIndex), UnitConversion.UnitTypeEnum.TypeFlowRate, "MMSCFD", UnitConvert23.DisplayUnit)
             Next
 
-            For modelIndex = 1 To 50
+            For modelIndex = 1 To ModelCount
 
                 If .ModelEvaluated(modelIndex) Then
                     lineText = "Model-" & Convert.ToString(Grid1.Item(0, modelIndex - 1).Value) & ":" & vbCrLf
@@ -602,7 +602,7 @@ Partial Public Class MainForm
             Next
 
             modelsFound = 0
-            For modelIndex = 1 To 50
+            For modelIndex = 1 To ModelCount
                 If .ModelEvaluated(modelIndex) Then
                     modelsFound = 1
                     Exit For

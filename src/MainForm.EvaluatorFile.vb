@@ -102,7 +102,7 @@ Partial Public Class MainForm
                     ' The header string checked by IsEvaluatorFile is read here and discarded.
                     value = reader.ReadString
 
-                    For index = 1 To 50
+                    For index = 1 To ModelCount
                         value = reader.ReadString
                         value = Trim(value)
                         ' If a stored path is not found, the same file name is tried in the
@@ -198,7 +198,7 @@ Partial Public Class MainForm
                     .AmbientTemperature.Maximum = CSng(value)
                     UnitConvert21.ReturnValue = Format(.AmbientTemperature.Maximum, "##0.0")
 
-                    For index = 1 To 50
+                    For index = 1 To ModelCount
                         ' There are 50 records of four fields each, in this order: step down Ps,
                         ' fixed load step, ignore safe speed, lowest Ps.
                         value = reader.ReadBoolean.ToString
@@ -218,7 +218,7 @@ Partial Public Class MainForm
                     ' while bytes remain, so a file with the first block but not the second still
                     ' loads.
                     If reader.BaseStream.Position < reader.BaseStream.Length Then
-                        For index = 0 To 49
+                        For index = 0 To ModelCount - 1
                             value = reader.ReadString
                             Grid1(0, index).Value = value
                         Next
@@ -229,7 +229,7 @@ Partial Public Class MainForm
                     If reader.BaseStream.Position < reader.BaseStream.Length Then
                         .SpecialMode = reader.ReadByte <> 0
 
-                        For index = 1 To 50
+                        For index = 1 To ModelCount
                             value = reader.ReadString
                             value = Trim(value)
                             If value <> "" Then

@@ -299,7 +299,7 @@ Partial Public Class MainForm
         ' Units that fail to load are skipped. Every loaded unit narrows the shared range: a lower
         ' bound only rises and an upper bound only falls. For example, unit limits of 10-80 and
         ' 20-90 give 20-80.
-        For Index = 2 To 50
+        For Index = 2 To ModelCount
             If LoadPrimaryViewerFile(Index, False) Then
                 If Ranges(0, 0) < FirstKernel.RangeInfo(1, 1) Then
                     Ranges(0, 0) = FirstKernel.RangeInfo(1, 1)

@@ -226,7 +226,7 @@ Partial Public Class MainForm
                 ' encoding and field order.
                 writer.Write("NORLETEC's eRCM Evaluator")
                 With Helpers.Config
-                    For i = 1 To 50
+                    For i = 1 To ModelCount
                         value = New String(.Models(i).ViewerFile)
                         ' An empty title becomes a single space, so every entry is written as a
                         ' non-empty string.
@@ -263,7 +263,7 @@ Partial Public Class MainForm
                     writer.Write(.PointCountIndex)
                     writer.Write(.AmbientTemperature.Minimum)
                     writer.Write(.AmbientTemperature.Maximum)
-                    For i = 1 To 50
+                    For i = 1 To ModelCount
                         writer.Write(.StepDownSuction(i))
                         ' A zero count is written as -1, and the in-memory state is changed as
                         ' well, so both agree that the row has no count.
@@ -273,7 +273,7 @@ Partial Public Class MainForm
                         writer.Write(.LowestSuction(i))
                     Next i
                     writer.Write(.MaxPressureDifference)
-                    For i = 0 To 49
+                    For i = 0 To ModelCount - 1
                         ' Convert.ToString gives an empty string for an empty cell. The grid needs
                         ' at least 50 rows, or the catch block reports an error.
                         value = Convert.ToString(Grid1.Item(0, i).Value)
@@ -281,7 +281,7 @@ Partial Public Class MainForm
                     Next i
                     writer.Write(.AtmPressure)
                     writer.Write(.SpecialMode)
-                    For i = 1 To 50
+                    For i = 1 To ModelCount
                         value = New String(.Models(i).SecondaryViewerFile)
                         If value = Nothing Then writer.Write(" ") Else writer.Write(value)
                     Next i

@@ -340,7 +340,7 @@ Partial Public Class MainForm
         UnitConvert7.ReturnValue = 100
         ' Expects at least 50 grid rows, with a combo-box cell in column 5. Row 0 is labelled
         ' "Model 1".
-        For counter = 0 To 49
+        For counter = 0 To ModelCount - 1
             Grid1(0, counter).Value = "Model " & CStr(counter + 1)
             Grid1(1, counter).Value = False
             Grid1(2, counter).Value = Nothing
@@ -357,7 +357,7 @@ Partial Public Class MainForm
             .BasePressure = 14.7F
             .BaseTemperature = 60
             ' Config arrays are used from 1 to 50, while grid rows run from 0 to 49.
-            For counter = 1 To 50
+            For counter = 1 To ModelCount
                 .Models(counter).ViewerFile = "".ToCharArray()
                 .Models(counter).SecondaryViewerFile = "".ToCharArray()
                 .Models(counter).Name = ""
@@ -390,7 +390,7 @@ Partial Public Class MainForm
     Private Sub ResetCalculationState()
         Dim counter As Integer
         With Config
-            For counter = 1 To 50
+            For counter = 1 To ModelCount
                 .TotalFlow(counter) = 0
                 .CoveredPoints(counter) = 0
                 .RandomSeed = 0

@@ -81,7 +81,7 @@ Partial Public Class MainForm
         Dim TempStr As String
         Dim Count As Integer = 0
 
-        For I = 1 To 50
+        For I = 1 To ModelCount
             If Config.ModelEvaluated(I) Then
                 Count += 1
             End If
@@ -92,7 +92,7 @@ Partial Public Class MainForm
             Report = Report & _resources.GetString("sReport00") & "          ©2001-2014 Contoso Ltd." & vbCrLf
             Report = Report & "Date: " & FormatDateTime(Now, DateFormat.LongDate) & vbCrLf & vbCrLf
             Report = Report & _resources.GetString("sReport01") & vbCrLf
-            For I = 1 To 50
+            For I = 1 To ModelCount
                 If Config.ModelEvaluated(I) Then
                     TempStr = New String(Config.Models(I).ViewerFile)
                     Report = Report & "Model-" & Convert.ToString(Grid1.Item(0, I - 1).Value) & ": " & TempStr & vbCrLf

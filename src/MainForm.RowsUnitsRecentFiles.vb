@@ -148,7 +148,7 @@ Partial Public Class MainForm
 
             Case System.Windows.Forms.Keys.Down
                 ' Row index 49 is treated as the last row. Down with or without Alt stops there.
-                If Grid1.CurrentCell.RowIndex + 1 > 49 Then Exit Sub
+                If Grid1.CurrentCell.RowIndex + 1 > ModelCount - 1 Then Exit Sub
                 ' Alt+Down mirrors Alt+Up with the row below. RowIndex + 1 is the current row's
                 ' Config index and RowIndex + 2 is the row below's.
                 If e.Modifiers = System.Windows.Forms.Keys.Alt Then 'Shift down the selected row

@@ -39,12 +39,12 @@ Partial Public Class MainForm
 		Grid1.Columns(3).Width = CInt(Grid1.Width / 12)
 		Grid1.Columns(4).Width = CInt(Grid1.Width / 10)
 		Grid1.Columns(6).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
-		Grid1.Rows.Add(50)
+		Grid1.Rows.Add(ModelCount)
 		Grid1.Columns(5).DefaultCellStyle.BackColor = Color.LightGray
 		Grid1.Columns(2).DefaultCellStyle.BackColor = Color.LightGray
 		Grid1.Columns(6).DefaultCellStyle.BackColor = Color.LightGray
 		Dim i As Integer
-		For i = 0 To 49
+		For i = 0 To ModelCount - 1
 			Grid1.Rows(i).Cells(0).Value = "Model " & CStr(i + 1)
 			' Locked cell by cell, not by column, so that ticking column 1 or 4 can unlock one row.
 			Grid1.Rows(i).Cells(2).ReadOnly = True
@@ -290,11 +290,11 @@ Partial Public Class MainForm
 	End Function
 
 	Private Sub AllocateArrays()
-		Helpers.Config.Models = New Helpers.Model(50) {}
+		Helpers.Config.Models = New Helpers.Model(ModelCount) {}
 		Dim i As Long
 		' VB array bounds are inclusive, so (50) gives 51 slots, 0 to 50. The model arrays can
 		' then be indexed directly by the 1-based model number, as IsLoadStepValid does.
-		For i = 0 To 50
+		For i = 0 To ModelCount
 			Helpers.Config.Models(i).ViewerFile = New Char(512) {}
 			Helpers.Config.Models(i).SecondaryViewerFile = New Char(512) {}
 		Next
@@ -304,13 +304,13 @@ Partial Public Class MainForm
 			Helpers.Config.StageTemperatureUnits(j).Data = New Char(512) {}
 		Next
 		Helpers.Config.StageTemperatures = New Helpers.FloatPair(6) {}
-		Helpers.Config.TotalFlow = New Double(50) {}
-		Helpers.Config.CoveredPoints = New Integer(50) {}
-		Helpers.Config.StepDownSuction = New Boolean(50) {}
-		Helpers.Config.IgnoreSafeSpeed = New Boolean(50) {}
-		Helpers.Config.FixedLoadStep = New Integer(50) {}
-		Helpers.Config.ModelEvaluated = New Boolean(50) {}
-		Helpers.Config.LowestSuction = New Single(50) {}
+		Helpers.Config.TotalFlow = New Double(ModelCount) {}
+		Helpers.Config.CoveredPoints = New Integer(ModelCount) {}
+		Helpers.Config.StepDownSuction = New Boolean(ModelCount) {}
+		Helpers.Config.IgnoreSafeSpeed = New Boolean(ModelCount) {}
+		Helpers.Config.FixedLoadStep = New Integer(ModelCount) {}
+		Helpers.Config.ModelEvaluated = New Boolean(ModelCount) {}
+		Helpers.Config.LowestSuction = New Single(ModelCount) {}
 		Helpers.Config.SuctionPressureUnit = New Char(10) {}
 		Helpers.Config.DischargePressureUnit = New Char(10) {}
 		Helpers.Config.AmbientTemperatureUnit = New Char(10) {}
