@@ -2,7 +2,6 @@ Option Explicit On
 Option Infer Off
 Imports eRCM_Kernel.eRCM_KernelControl
 Imports eRCM_Kernel.eRCM_KernelControl.database_functions
-Imports System.Drawing.Printing
 
 <Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Public Class MainForm
